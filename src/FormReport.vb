@@ -1,0 +1,18 @@
+Public Class FormReport
+
+    Private Sub FormReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' With no order number, the designer's embedded report stays shown.
+        If Not IsNothing(mdl.SONumber) Then
+            'We Need A Report
+            Dim _PathReport As String = Application.StartupPath & "\Reports\SL01SlsOrd-report.rpt"
+            Dim rptReport As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            Dim dsSet As New DataSet
+            dsSet = ifc.Print(mdl.SONumber, mdl.strUserLogin, "ReportSet")
+            rptReport.Load(_PathReport)
+            rptReport.SetDataSource(dsSet)
+            ' Overrides the designer's embedded report with the layout file loaded above.
+            CRViewer.ReportSource = rptReport
+            CRViewer.Show()
+        End If
+    End Sub
+End Class

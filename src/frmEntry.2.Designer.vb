@@ -1,0 +1,62 @@
+Partial Class frmEntry
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlBtn As System.Windows.Forms.Panel
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
+    Friend WithEvents lblPreview As System.Windows.Forms.Label
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents lblDelete As System.Windows.Forms.Label
+    Friend WithEvents lblNew As System.Windows.Forms.Label
+    Friend WithEvents btnEdit As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents lblEdit As System.Windows.Forms.Label
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents lblSave As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents lblCancel As System.Windows.Forms.Label
+    Friend WithEvents pnlHeader As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblProgramName As System.Windows.Forms.Label
+    Friend WithEvents pnlEntry As System.Windows.Forms.Panel
+    Friend WithEvents TxtSumAmount As System.Windows.Forms.TextBox
+    Friend WithEvents TxtSumWeight As System.Windows.Forms.TextBox
+    Friend WithEvents CbCustomer As System.Windows.Forms.ComboBox
+    Friend WithEvents CbTax As System.Windows.Forms.ComboBox
+    Friend WithEvents CbHandlingClass As System.Windows.Forms.ComboBox
+    Friend WithEvents CbSOStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents gbDetail As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents lblRemove As System.Windows.Forms.Label
+    Friend WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents lblAdd As System.Windows.Forms.Label
+    Friend WithEvents GridDetail As System.Windows.Forms.DataGridView
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents CbSettleTerm As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents pnlStatus As System.Windows.Forms.Panel
+    Friend WithEvents TxtStatus As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents pnlModified As System.Windows.Forms.Panel
+    Friend WithEvents TxtModDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents TxtModUser As System.Windows.Forms.TextBox
+    Friend WithEvents pnlCreated As System.Windows.Forms.Panel
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents TxtCreatedUser As System.Windows.Forms.TextBox
+    Friend WithEvents TxtCreatedDate As System.Windows.Forms.TextBox
+    Friend WithEvents TxtContact As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents TxtSumQty As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents CbFacility As System.Windows.Forms.ComboBox
+
+End Class
