@@ -983,7 +983,7 @@ Module mdl
         Return date1
     End Function
 
-    Public Sub ShowMessageBox(ByVal msgCode2 As String, ByVal parm1 As String, ByVal parm2 As String)
+    Public Sub ShowMessageBox(ByVal msgCode2 As String, Optional ByVal parm1 As String = "", Optional ByVal parm2 As String = "")
         ' Both values go inside SQL string literals, so single quotes are doubled first.
         parm1 = parm1.Replace("'", "''")
         parm2 = parm2.Replace("'", "''")
