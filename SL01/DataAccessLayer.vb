@@ -84,6 +84,15 @@ Public Class DataAccessLayer
         End Using
     End Sub
 
+    ''' <summary>Runs a stored procedure; errors go to the caller.</summary>
+    Friend Sub runProcedure(ByVal name As String, ByVal ParamArray parameters() As SqlParameter)
+        Using conn As New SqlConnection(connectionString), cmd As New SqlCommand(name, conn) With {.CommandType = CommandType.StoredProcedure}
+            cmd.Parameters.AddRange(parameters)
+            conn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     Private Shared Function NewCommand(ByVal sql As String, ByVal conn As SqlConnection, ByVal values() As Object) As SqlCommand
         Dim cmd As New SqlCommand(sql, conn)
         For i As Integer = 0 To values.Length - 1

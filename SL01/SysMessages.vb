@@ -13,7 +13,7 @@ Public Class SysMessages
         If dt.Rows.Count = 0 Then Return Nothing
         Dim description As String = dt.Rows(0)("Description").ToString
         Dim body As String = description.Replace("XX", parm1)
-        Return dt.Rows(0)("Messagecode").ToString & " - " & body.Substring(0, body.TrimEnd(" "c).Length - 2) & Right(description, 2).Replace("YY", parm2)
+        Return (dt.Rows(0)("Messagecode").ToString & " - " & body.Substring(0, body.TrimEnd(" "c).Length - 2) & Right(description, 2).Replace("YY", parm2)).Trim
     End Function
 
     Public Function fGetmessageType(ByVal msgCode2 As String) As String

@@ -240,7 +240,7 @@ CREATE TRIGGER SLS_Order_rowversion BEFORE INSERT OR UPDATE ON SLS_Order
     FOR EACH ROW EXECUTE FUNCTION next_rowversion();
 
 CREATE TABLE SLS_Order_Detail (
-    SONo varchar(11) NOT NULL REFERENCES SLS_Order,
+    SONo varchar(11) NOT NULL,
     SOSeqNo int NOT NULL,
     ProductNo varchar(20) NOT NULL,
     DeliveryDate date,
