@@ -59,22 +59,32 @@ Public Class Ui
     End Function
 
     Private Sub Drive(ByVal scenario As Action(Of Ui))
-        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, AddressOf Tick
-        timer.Start()
+        Dim timer = NewTimer()
         Try
             scenario(Me)
         Catch ex As Exception
             failure = ex
         End Try
-        timer.Stop()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+        timer.Dispose()
+        For Each f As Form In OpenForms()
             f.Dispose()
         Next
     End Sub
 
+    ''' <summary>This thread's open forms (Mono lists every thread's forms together).</summary>
+    Private Shared Function OpenForms() As Form()
+        Return Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).ToArray
+    End Function
+
+    Private Function NewTimer() As System.Windows.Forms.Timer
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, AddressOf Tick
+        timer.Start()
+        Return timer
+    End Function
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+        For Each f As Form In OpenForms()
             If f.GetType.Name = "MessageBoxForm" Then
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Dim buttons = f.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
@@ -84,17 +94,22 @@ Public Class Ui
             End If
         Next
         If steps.Count = 0 Then Return
-        Dim target As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = steps.Peek.Key AndAlso f.Visible)
+        Dim target As Form = OpenForms.FirstOrDefault(Function(f) f.Name = steps.Peek.Key AndAlso f.Visible)
         If target Is Nothing Then Return
         Dim stepAction = steps.Dequeue.Value
+        ' A timer does not tick again while its handler runs, so the step's own dialogs are served by
+        ' a new one.
+        Dim inner = NewTimer()
         Try
             stepAction(target)
         Catch ex As Exception
             If failure Is Nothing Then failure = ex
+        Finally
+            inner.Dispose()
         End Try
         ' A step that ends the scenario closes the forms it leaves open.
         If steps.Count = 0 AndAlso failure IsNot Nothing Then
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+            For Each f As Form In OpenForms()
                 f.Dispose()
             Next
         End If
