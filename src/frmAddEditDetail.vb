@@ -747,9 +747,9 @@ Public Class frmAddEditDetail
 
     Private Sub mtbDeliveryDate_TextChanged(sender As Object, e As EventArgs) Handles mtbDeliveryDate.TextChanged
         Try
-            ' A length of 10 means the mask is completely filled. The check is skipped while the
-            ' form is being cleared (see FormClosing).
-            If mtbDeliveryDate.Text.Length = 10 And stateList <> "search" Then
+            ' Only a completely filled mask is checked (Mono's Text still holds the prompt
+            ' characters here). The check is skipped while the form is being cleared (see FormClosing).
+            If mtbDeliveryDate.MaskFull And stateList <> "search" Then
                 If validateBackDateFormat(mtbDeliveryDate, "Delivery Date") Then
                     txtDeliveryTime.Select()
                 End If

@@ -494,9 +494,9 @@ End Sub
 
 Private Sub TxtSODate_TextChanged(sender As Object, e As EventArgs) Handles TxtSODate.TextChanged
     Try
-        ' Ten characters is a complete dd/MM/yyyy value. Focus jumps ahead only then, and never in
-        ' search mode.
-        If TxtSODate.Text.Length = 10 And stateEntry <> "search" Then
+        ' A full mask is a complete dd/MM/yyyy value (Mono's Text still holds the prompt characters
+        ' here). Focus jumps ahead only then, and never in search mode.
+        If TxtSODate.MaskFull And stateEntry <> "search" Then
             If validateDateFormat(TxtSODate, "SO Date") Then
                 If stateEntry = "new" And TxtSODate.Text.Length = 10 Then
                     CbHandlingClass.Select()

@@ -19,6 +19,7 @@ Public Class Ui
     Public Answer As DialogResult = DialogResult.Yes
     Private ReadOnly steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     Private failure As Exception
+    Private seen As Form
 
     ''' <summary>Runs the step once a visible form of that name is open (steps run in queue order).</summary>
     Public Sub [When](ByVal formName As String, ByVal stepAction As Action(Of Form))
@@ -53,7 +54,14 @@ Public Class Ui
         Dim thread As New Thread(Sub() ui.Drive(scenario))
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
-        If Not thread.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The scenario did not finish.")
+        If Not thread.Join(TimeSpan.FromSeconds(90)) Then
+            ' The forms left open are closed so that the next test does not hang behind them.
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                f.BeginInvoke(New MethodInvoker(AddressOf f.Dispose))
+            Next
+            thread.Join(TimeSpan.FromSeconds(10))
+            Throw New TimeoutException("The scenario did not finish: " & String.Join(", ", ui.Messages))
+        End If
         If ui.failure IsNot Nothing Then Throw New Exception("The scenario failed: " & ui.failure.Message, ui.failure)
         Return ui
     End Function
@@ -73,7 +81,7 @@ Public Class Ui
 
     ''' <summary>This thread's open forms (Mono lists every thread's forms together).</summary>
     Private Shared Function OpenForms() As Form()
-        Return Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.InvokeRequired).ToArray
+        Return Application.OpenForms.Cast(Of Form).Where(Function(f) Not f.IsDisposed AndAlso Not f.InvokeRequired).ToArray
     End Function
 
     Private Function NewTimer() As System.Windows.Forms.Timer
@@ -84,6 +92,14 @@ Public Class Ui
     End Function
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Serve()
+        Catch ex As Exception
+            If failure Is Nothing Then failure = ex
+        End Try
+    End Sub
+
+    Private Sub Serve()
         For Each f As Form In OpenForms()
             If f.GetType.Name = "MessageBoxForm" Then
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
@@ -95,7 +111,10 @@ Public Class Ui
         Next
         If steps.Count = 0 Then Return
         Dim target As Form = OpenForms.FirstOrDefault(Function(f) f.Name = steps.Peek.Key AndAlso f.Visible)
-        If target Is Nothing Then Return
+        ' A form is served from the second tick that finds it, once its modal loop is surely running.
+        Dim firstSight As Boolean = target IsNot seen
+        seen = target
+        If target Is Nothing OrElse firstSight Then Return
         Dim stepAction = steps.Dequeue.Value
         ' A timer does not tick again while its handler runs, so the step's own dialogs are served by
         ' a new one.
