@@ -44,10 +44,10 @@ INSERT INTO MST_Customer (CustomerCode, CustomerName, Contact, SettleTermCode, C
     ('C003', 'PT Sinar Baja', 'Hendra', 'CBD', 'IDR', 0);
 
 INSERT INTO MST_Ship_To_Location (ShipToLocationCode, ShipToLocationName, CustomerCode) VALUES
-    ('C001-CKR', 'Cikarang plant', 'C001'),
-    ('C001-SNT', 'Sunter plant', 'C001'),
-    ('C002-BKS', 'Bekasi plant', 'C002'),
-    ('C003-SBY', 'Surabaya warehouse', 'C003');
+    ('CKR1', 'Cikarang plant', 'C001'),
+    ('SNT1', 'Sunter plant', 'C001'),
+    ('BKS1', 'Bekasi plant', 'C002'),
+    ('SBY1', 'Surabaya warehouse', 'C003');
 
 INSERT INTO MST_Location (LocationCode, LocationName) VALUES
     ('JKT', 'Jakarta'),

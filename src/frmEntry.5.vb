@@ -471,7 +471,7 @@ Partial Public Class frmEntry
             bCLPercent = (bCreditBalance / CustomerCL) * 100
             Dim idx = bCLPercent.ToString.IndexOf(".")
             If idx > 0 Then
-                TxtBalancePercent.Text = bCLPercent.ToString.Substring(0, idx + 3)
+                TxtBalancePercent.Text = bCLPercent.ToString.Substring(0, Math.Min(idx + 3, bCLPercent.ToString.Length))
             Else
                 TxtBalancePercent.Text = bCLPercent.ToString("N2")
             End If
@@ -597,7 +597,7 @@ Partial Public Class frmEntry
         ' The percentage text is cut after two decimals, not rounded, so 15.678 shows as "15.67".
         Dim idx = bBalancePercent.ToString.IndexOf(".")
         If idx > 0 Then
-            TxtBalancePercent.Text = bBalancePercent.ToString.Substring(0, idx + 3)
+            TxtBalancePercent.Text = bBalancePercent.ToString.Substring(0, Math.Min(idx + 3, bBalancePercent.ToString.Length))
         Else
             TxtBalancePercent.Text = bBalancePercent.ToString("N2")
         End If

@@ -43,6 +43,6 @@ Public Module TestDb
              "INSERT INTO SLS_Order_Detail (SONo, SOSeqNo, ProductNo, DeliveryDate, DeliveryTime, DeliveryPlace, LocationCode, PlantCode, MakerCode, MillCode, " &
              "CommodityCode, SpecificationCode, Oiling, Thick, Width, Length1, Qty, QtyPerPack, Weight, WeightPerSheet, UOMCode, CurrencyCode, Price, Amount, " &
              "SOStatus, Status, EntUserID) " &
-             $"VALUES ('{soNo}', 1, '100001', '2026-12-20', '08:00', 'C001-CKR', '{location}', '{location}1', 'KS', 'K1', 'CR', 'SPCC', 'O', 0.8, 1219, 2438, 10, 50, 186.86, 18.686, 'SH', 'IDR', {totalAmount / 10}, {totalAmount}, 'O', '{status}', 'SALES01')")
+             $"VALUES ('{soNo}', 1, '100001', '2026-12-20', '08:00', 'CKR1', '{location}', '{location}1', 'KS', 'K1', 'CR', 'SPCC', 'O', 0.8, 1219, 2438, 10, 50, 186.86, 18.686, 'SH', 'IDR', {totalAmount / 10}, {totalAmount}, 'O', '{status}', 'SALES01')")
     End Sub
 End Module

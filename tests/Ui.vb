@@ -126,12 +126,22 @@ Public Class Ui
         Finally
             inner.Dispose()
         End Try
-        ' A step that ends the scenario closes the forms it leaves open.
-        If steps.Count = 0 AndAlso failure IsNot Nothing Then
+        ' A failed step closes every form, so that the scenario ends.
+        If failure IsNot Nothing Then
             For Each f As Form In OpenForms()
                 f.Dispose()
             Next
         End If
+    End Sub
+
+    ''' <summary>Raises a control's event as the user's action would, e.g. "OnDoubleClick".</summary>
+    Public Shared Sub Raise(ByVal target As Control, ByVal onEvent As String, Optional ByVal args As EventArgs = Nothing)
+        target.GetType.GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {If(args, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>The Enter key pressed in a box.</summary>
+    Public Shared Sub Enter(ByVal target As Control)
+        Raise(target, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
     ''' <summary>The last message box text, or "" when none was shown.</summary>
