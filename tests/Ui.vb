@@ -20,6 +20,8 @@ Public Class Ui
     Private ReadOnly steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
     Private failure As Exception
     Private seen As Form
+    ''' <summary>Set once the scenario is over: what the forms say as they are closed is not kept.</summary>
+    Private closing As Boolean
 
     ''' <summary>Runs the step once a visible form of that name is open (steps run in queue order).</summary>
     Public Sub [When](ByVal formName As String, ByVal stepAction As Action(Of Form))
@@ -41,7 +43,10 @@ Public Class Ui
                                                 Try
                                                     scenario(ui, f)
                                                 Finally
-                                                    f.Dispose()
+                                                    ui.closing = True
+                                                    For Each other As Form In OpenForms()
+                                                        other.Dispose()
+                                                    Next
                                                 End Try
                                             End Sub)
                        mdl.Main(If(programArgs, Args()))
@@ -104,7 +109,7 @@ Public Class Ui
             If f.GetType.Name = "MessageBoxForm" Then
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Dim buttons = f.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                Messages.Add(f.Text & ": " & text)
+                If Not closing Then Messages.Add(f.Text & ": " & text)
                 f.DialogResult = If(buttons = MessageBoxButtons.YesNo, Answer, DialogResult.OK)
                 Return
             End If
