@@ -136,8 +136,6 @@ Partial Public Class frmEntry
                             End If
 
                         End If
-                        ' New-order lines pass "Y" in the position where lines added during an
-                        ' edit pass "O".
                         SQLSaveDetail = ifc.SaveSODetail(SONumber, CInt(GridDetail.Rows(j).Cells("colSeqNo").Value.ToString.Trim), _
                                                         GridDetail.Rows(j).Cells("colProductNo").Value.ToString.Trim, _
                                                         GridDetail.Rows(j).Cells("colDlvDate").Value.ToString.Trim, _
@@ -167,7 +165,7 @@ Partial Public Class frmEntry
                                                         GridDetail.Rows(j).Cells("colRemark").Value.ToString.Trim, _
                                                         "Y", _
                                                         GridDetail.Rows(j).Cells("colFileInspectionDrawing").Value.ToString.Trim, _
-                                                        "Y", _
+                                                        "O", _
                                                         GridDetail.Rows(j).Cells("colNextProcess").Value.ToString.Trim, _
                                                         GridDetail.Rows(j).Cells("colNextDocNo").Value.ToString.Trim, _
                                                         strUserLogin, SystemInformation.ComputerName, "SL01SlsOrd")

@@ -1,0 +1,155 @@
+''' <summary>Orders: save a new order, open, edit and save, delete, and what blocks them.</summary>
+Public Class OrderTests
+
+    ''' <summary>Search, then a double-click on the order's row.</summary>
+    Private Shared Function Open(ByVal search As frmSearch, ByVal soNo As String) As frmEntry
+        search.btnSearch.PerformClick()
+        search.dgvSearch.CurrentCell = search.dgvSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colSONo").Value = soNo).Cells("colSONo")
+        Ui.Raise(search.dgvSearch, "OnDoubleClick")
+        Return Application.OpenForms.OfType(Of frmEntry).Single
+    End Function
+
+    <Fact>
+    Public Sub NewOrderWithTwoLinesIsSavedUnderTheNextNumber()
+        TestDb.Reset()
+        Dim prefix As String = "SO" & Date.Today.ToString("yyMM")
+        TestDb.AddOrder(prefix & "0007", "C002", 1000, soDate:=Date.Today.ToString("yyyy-MM-dd"))
+        Dim drawing As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllBytes(drawing, {1, 2, 3, 200})
+        Dim runNo As String = Nothing
+        Dim lines As Integer
+        Dim saveOn As Boolean = True
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = NewOrder(search)
+                               FillHeader(entry)
+                               AddLine(r, entry, "100001", "100", Sub(line) line.txtInspectionDrawing.Text = drawing)
+                               AddLine(r, entry, "100002", "1", Sub(line)
+                                                                    Type(line.txtWeight, "2000")
+                                                                    Ui.Raise(line.cmbUom, "OnSelectionChangeCommitted")
+                                                                End Sub)
+                               entry.btnSave.PerformClick()
+                               runNo = entry.TxtSORunNo.Text
+                               lines = entry.GridDetail.Rows.Count
+                               saveOn = entry.btnSave.Enabled
+                           End Sub)
+        Assert.Equal("INFORMATION: SLS010 - Data has been added.", run.LastMessage)
+        Assert.Equal("0008", runNo)
+        Assert.Equal(2, lines)
+        Assert.False(saveOn)
+        Dim header = TestDb.Query($"SELECT * FROM SLS_Order WHERE SONo = '{prefix}0008'").Rows(0)
+        Assert.Equal("C001", header("CustomerCode"))
+        Assert.Equal(52100000D, CDec(header("TotalAmount")))
+        Assert.Equal("Y", header("Status"))
+        Dim detail = TestDb.Query($"SELECT SOSeqNo, Amount, SOStatus, InspDrawing FROM SLS_Order_Detail WHERE SONo = '{prefix}0008' ORDER BY SOSeqNo")
+        Assert.Equal({26500000D, 25600000D}, detail.Rows.Cast(Of DataRow).Select(Function(d) CDec(d("Amount"))))
+        Assert.All(detail.Rows.Cast(Of DataRow), Sub(d) Assert.Equal("O", d("SOStatus")))
+        Assert.Equal(drawing, detail.Rows(0)("InspDrawing"))
+        Assert.Equal(New Byte() {1, 2, 3, 200}, TestDb.Value($"SELECT Image FROM SYS_Image WHERE ProgramID = 'SL01SlsOrd' AND UploadPath = '{drawing}'"))
+    End Sub
+
+    <Fact>
+    Public Sub OpenedOrderIsEditedAndSavedWithANewTimestamp()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        Dim before = TestDb.Value("SELECT Timestamp FROM SLS_Order WHERE SONo = 'SO26120001'")
+        Dim customer, runNo, balance, created, lineQty As String
+        Dim readOnlyNote As Boolean
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = Open(search, "SO26120001")
+                               customer = entry.CbCustomer.Text
+                               runNo = entry.TxtSORunNo.Text
+                               balance = entry.TxtBalanceCL.Text
+                               created = entry.TxtCreatedUser.Text
+                               readOnlyNote = entry.TxtNote.ReadOnly
+                               entry.btnEdit.PerformClick()
+                               entry.TxtNote.Text = "Deliver in two trucks"
+                               r.When("frmAddEditDetail", Sub(f)
+                                                              Dim line = CType(f, frmAddEditDetail)
+                                                              Type(line.txtQty, "20")
+                                                              Ui.Raise(line.cmbUom, "OnSelectionChangeCommitted")
+                                                              line.btnOK.PerformClick()
+                                                          End Sub)
+                               Ui.Raise(entry.GridDetail, "OnDoubleClick")
+                               entry.btnSave.PerformClick()
+                               lineQty = Cell(entry, 0, "colQty")
+                           End Sub)
+        Assert.Equal("C001 - PT Astra Otoparts", customer)
+        Assert.Equal("0001", runNo)
+        Assert.Equal("450,000,000.00", balance)
+        Assert.Equal("SALES01", created)
+        Assert.True(readOnlyNote)
+        Assert.Equal("INFORMATION: SLS011 - Data has been updated.", run.LastMessage)
+        Assert.Equal("20", lineQty)
+        Assert.Equal("Deliver in two trucks", TestDb.Value("SELECT Note FROM SLS_Order WHERE SONo = 'SO26120001'"))
+        Assert.Equal(5300000D, CDec(TestDb.Value("SELECT Amount FROM SLS_Order_Detail WHERE SONo = 'SO26120001'")))
+        Assert.NotEqual(before, TestDb.Value("SELECT Timestamp FROM SLS_Order WHERE SONo = 'SO26120001'"))
+    End Sub
+
+    <Fact>
+    Public Sub ChangeByAnotherUserRefusesTheSave()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = Open(search, "SO26120001")
+                               entry.btnEdit.PerformClick()
+                               entry.TxtNote.Text = "Mine"
+                               TestDb.Exec("UPDATE SLS_Order SET Note = 'Theirs' WHERE SONo = 'SO26120001'")
+                               entry.btnSave.PerformClick()
+                           End Sub)
+        Assert.Equal("WARNING: SLS013 - The data has been changed by another user", run.LastMessage)
+        Assert.Equal("Theirs", TestDb.Value("SELECT Note FROM SLS_Order WHERE SONo = 'SO26120001'"))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAfterYesDeactivatesOrderAndLines()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = Open(search, "SO26120001")
+                               entry.btnDelete.PerformClick()
+                           End Sub)
+        Assert.Equal({"QUESTION: SLS023 - Are you sure want to delete this record ?", "INFORMATION: SLS012 - Data has been deleted"}, run.Messages)
+        Assert.Equal("N", TestDb.Value("SELECT Status FROM SLS_Order WHERE SONo = 'SO26120001'"))
+        Assert.Equal("N", TestDb.Value("SELECT Status FROM SLS_Order_Detail WHERE SONo = 'SO26120001'"))
+    End Sub
+
+    <Fact>
+    Public Sub FreezeAndSecuredDatesBlock()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        Dim panelsOn As Boolean = True
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = NewOrder(search)
+                               FillHeader(entry)
+                               entry.TxtSODate.Text = "15/03/2025"
+                               entry.btnSave.PerformClick()
+                               entry.Dispose()
+                               entry = Open(search, "SO26120001")
+                               TestDb.Exec("INSERT INTO SYS_Freeze_Period VALUES (GETDATE() - interval '1 hour', GETDATE() + interval '1 hour')")
+                               entry.btnDelete.PerformClick()
+                               entry.Dispose()
+                               entry = NewOrder(search)
+                               panelsOn = entry.pnlBtn.Enabled Or entry.pnlHeader.Enabled Or entry.pnlEntry.Enabled
+                           End Sub)
+        Assert.Contains("WARNING: SLS005 - Date cannot used during secure date period!", run.Messages)
+        Assert.False(panelsOn)
+        Assert.Equal("WARNING: SLS014 - Data cannot be changed during the freeze period!", run.LastMessage)
+        Assert.Equal(1, TestDb.Query("SELECT * FROM SLS_Order").Rows.Count)
+        Assert.Equal("Y", TestDb.Value("SELECT Status FROM SLS_Order WHERE SONo = 'SO26120001'"))
+    End Sub
+
+    <Fact>
+    Public Sub OrderAtLoadingRequestWarnsAndCannotBeDeleted()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        TestDb.Exec("UPDATE SLS_Order SET KanbanFlag = 'N'; INSERT INTO DLV_LR_Detail VALUES ('LR1', 1, 'SO26120001', 1, 'Y')")
+        Dim deleteOn As Boolean = True
+        Dim run = Ui.Start(Sub(r, search)
+                               search.RbNonKanban.Checked = True
+                               Dim entry = Open(search, "SO26120001")
+                               deleteOn = entry.btnDelete.Enabled
+                           End Sub)
+        Assert.Equal("WARNING: SLS016 - Sales Order already at loading request.", run.LastMessage)
+        Assert.False(deleteOn)
+    End Sub
+End Class
