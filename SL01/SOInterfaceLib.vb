@@ -147,7 +147,41 @@ Public Class SOInterfaceLib
     ''' and the printing user) and Detail (its active lines).
     ''' </summary>
     Public Function Print(ByVal soNo As String, ByVal userID As String, ByVal dataSetName As String) As DataSet
-        Throw New NotImplementedException("Print")
+        Dim report As New DataSet(dataSetName)
+        Dim header As DataTable = dal.GetDataTable("SELECT h.SONo, h.SODate, h.SOStatus, h.CommercialFlag, h.KanbanFlag, " &
+            "h.HandlingClassCode + ' - ' + hc.HandlingClassName AS HandlingClass, h.SalesPIC + ' - ' + e.EmployeeName AS SalesPIC, " &
+            "h.TaxCode + ' - ' + t.TaxName AS Tax, h.FacilityCode + ' - ' + f.FacilityName AS Facility, h.CustomerCode, c.CustomerName, c.Contact, " &
+            "h.SettleTermCode + ' - ' + s.SettleTermName AS SettleTerm, h.CurrencyCode, h.CustPONo, h.DeliveryTolerance, h.TotalQty, h.TotalWeight, " &
+            "h.TotalAmount, h.Note, u.FullName AS PrintedBy " &
+            "FROM SLS_Order h " &
+            "LEFT JOIN MST_Handling_Class hc ON hc.HandlingClassCode = h.HandlingClassCode " &
+            "LEFT JOIN MST_Employee e ON e.EmployeeCode = h.SalesPIC " &
+            "LEFT JOIN MST_Tax t ON t.TaxCode = h.TaxCode " &
+            "LEFT JOIN MST_Facility f ON f.FacilityCode = h.FacilityCode " &
+            "LEFT JOIN MST_Customer c ON c.CustomerCode = h.CustomerCode " &
+            "LEFT JOIN MST_Settlement_Condition s ON s.SettleTermCode = h.SettleTermCode " &
+            "LEFT JOIN SYS_User u ON u.UserID = @p1 " &
+            "WHERE h.SONo = @p0", soNo, userID)
+        header.TableName = "Header"
+        Dim detail As DataTable = dal.GetDataTable("SELECT d.SOSeqNo, d.ProductNo, d.PartNo, d.PartName, d.Model, d.DeliveryDate, d.DeliveryTime, " &
+            "d.DeliveryPlace + ' - ' + p.ShipToLocationName AS DeliveryPlace, d.LocationCode + ' - ' + l.LocationName AS Location, " &
+            "d.PlantCode + ' - ' + pl.PlantName AS Plant, mk.MakerName AS Maker, ml.MillName AS Mill, cm.CommodityName AS Commodity, " &
+            "d.SpecificationCode + ' - ' + sp.SpecificationName AS Specification, d.CoatingCode + ' - ' + co.CoatingName AS Coating, " &
+            "d.Oiling, d.Thick, d.Width, d.Length1, d.Length2, d.Qty, d.Weight, d.UOMCode, d.CurrencyCode, d.Price, d.Amount, d.Remark " &
+            "FROM SLS_Order_Detail d " &
+            "LEFT JOIN MST_Ship_To_Location p ON p.ShipToLocationCode = d.DeliveryPlace " &
+            "LEFT JOIN MST_Location l ON l.LocationCode = d.LocationCode " &
+            "LEFT JOIN MST_Plant pl ON pl.PlantCode = d.PlantCode " &
+            "LEFT JOIN MST_Maker mk ON mk.MakerCode = d.MakerCode " &
+            "LEFT JOIN MST_Mill ml ON ml.MillCode = d.MillCode " &
+            "LEFT JOIN MST_Commodity cm ON cm.CommodityCode = d.CommodityCode " &
+            "LEFT JOIN MST_Specification sp ON sp.SpecificationCode = d.SpecificationCode " &
+            "LEFT JOIN MST_Coating co ON co.CoatingCode = d.CoatingCode " &
+            "WHERE d.SONo = @p0 AND d.Status = 'Y' ORDER BY d.SOSeqNo", soNo)
+        detail.TableName = "Detail"
+        report.Tables.Add(header)
+        report.Tables.Add(detail)
+        Return report
     End Function
 
     ''' <summary>Writes an uploaded order's totals and credit figures once its lines are known.</summary>

@@ -12,6 +12,14 @@ Public Module Entry
         Return Application.OpenForms.OfType(Of frmEntry).Single
     End Function
 
+    ''' <summary>Search, then a double-click on the order's row.</summary>
+    Public Function OpenOrder(ByVal search As frmSearch, ByVal soNo As String) As frmEntry
+        search.btnSearch.PerformClick()
+        search.dgvSearch.CurrentCell = search.dgvSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colSONo").Value = soNo).Cells("colSONo")
+        Ui.Raise(search.dgvSearch, "OnDoubleClick")
+        Return Application.OpenForms.OfType(Of frmEntry).Single
+    End Function
+
     ''' <summary>
     ''' The header: codes typed and confirmed with Enter, which fills the customer's contact, terms,
     ''' currency and credit, and the facilities of the tax.

@@ -1,14 +1,6 @@
 ''' <summary>Orders: save a new order, open, edit and save, delete, and what blocks them.</summary>
 Public Class OrderTests
 
-    ''' <summary>Search, then a double-click on the order's row.</summary>
-    Private Shared Function Open(ByVal search As frmSearch, ByVal soNo As String) As frmEntry
-        search.btnSearch.PerformClick()
-        search.dgvSearch.CurrentCell = search.dgvSearch.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("colSONo").Value = soNo).Cells("colSONo")
-        Ui.Raise(search.dgvSearch, "OnDoubleClick")
-        Return Application.OpenForms.OfType(Of frmEntry).Single
-    End Function
-
     <Fact>
     Public Sub NewOrderWithTwoLinesIsSavedUnderTheNextNumber()
         TestDb.Reset()
@@ -55,7 +47,7 @@ Public Class OrderTests
         Dim customer, runNo, balance, created, lineQty As String
         Dim readOnlyNote As Boolean
         Dim run = Ui.Start(Sub(r, search)
-                               Dim entry = Open(search, "SO26120001")
+                               Dim entry = OpenOrder(search, "SO26120001")
                                customer = entry.CbCustomer.Text
                                runNo = entry.TxtSORunNo.Text
                                balance = entry.TxtBalanceCL.Text
@@ -90,7 +82,7 @@ Public Class OrderTests
         TestDb.Reset()
         TestDb.AddOrder("SO26120001", "C001", 50000000)
         Dim run = Ui.Start(Sub(r, search)
-                               Dim entry = Open(search, "SO26120001")
+                               Dim entry = OpenOrder(search, "SO26120001")
                                entry.btnEdit.PerformClick()
                                entry.TxtNote.Text = "Mine"
                                TestDb.Exec("UPDATE SLS_Order SET Note = 'Theirs' WHERE SONo = 'SO26120001'")
@@ -105,7 +97,7 @@ Public Class OrderTests
         TestDb.Reset()
         TestDb.AddOrder("SO26120001", "C001", 50000000)
         Dim run = Ui.Start(Sub(r, search)
-                               Dim entry = Open(search, "SO26120001")
+                               Dim entry = OpenOrder(search, "SO26120001")
                                entry.btnDelete.PerformClick()
                            End Sub)
         Assert.Equal({"QUESTION: SLS023 - Are you sure want to delete this record ?", "INFORMATION: SLS012 - Data has been deleted"}, run.Messages)
@@ -124,7 +116,7 @@ Public Class OrderTests
                                entry.TxtSODate.Text = "15/03/2025"
                                entry.btnSave.PerformClick()
                                entry.Dispose()
-                               entry = Open(search, "SO26120001")
+                               entry = OpenOrder(search, "SO26120001")
                                TestDb.Exec("INSERT INTO SYS_Freeze_Period VALUES (GETDATE() - interval '1 hour', GETDATE() + interval '1 hour')")
                                entry.btnDelete.PerformClick()
                                entry.Dispose()
@@ -146,7 +138,7 @@ Public Class OrderTests
         Dim deleteOn As Boolean = True
         Dim run = Ui.Start(Sub(r, search)
                                search.RbNonKanban.Checked = True
-                               Dim entry = Open(search, "SO26120001")
+                               Dim entry = OpenOrder(search, "SO26120001")
                                deleteOn = entry.btnDelete.Enabled
                            End Sub)
         Assert.Equal("WARNING: SLS016 - Sales Order already at loading request.", run.LastMessage)
