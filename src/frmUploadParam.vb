@@ -197,8 +197,9 @@ Public Class frmUploadParam
         End If
         totalAmountSO += totalScrapStock
         balanceCL = creditLimit - totalShipped - totalBuyingOnProgress - totalClaim - totalPaid - totalAmountSO + totalOut
+        If creditLimit <= 0 Then Return False
         balancePercent = Math.Round((balanceCL / creditLimit) * 100, 3, MidpointRounding.ToEven)
-        Return True
+        Return balancePercent > 0
     End Function
 
     Public Sub GetProductWeightSheet(ByVal prodNo As String)

@@ -65,7 +65,7 @@ Public Class Ui
                 f.BeginInvoke(New MethodInvoker(AddressOf f.Dispose))
             Next
             thread.Join(TimeSpan.FromSeconds(10))
-            Throw New TimeoutException("The scenario did not finish: " & String.Join(", ", ui.Messages))
+            Throw New TimeoutException("The scenario did not finish: " & String.Join(", ", ui.Messages) & If(ui.failure Is Nothing, "", " after " & ui.failure.ToString))
         End If
         If ui.failure IsNot Nothing Then Throw New Exception("The scenario failed: " & ui.failure.Message, ui.failure)
         Return ui
