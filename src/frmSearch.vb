@@ -10,11 +10,11 @@ Public Class frmSearch
     ''' screen holds an unsaved edit (Save enabled), the user is sent there and nothing is reset.
     ''' </summary>
     Private Sub btnNew_Click(sender As Object, e As EventArgs) Handles btnNew.Click
-        ' Set before either branch so that both paths start from the new state with an empty SO
-        ' number.
-        stateEntry = "new"
-        SONumber = ""
+        ' Both paths that open or reset the entry screen start from the new state with an empty SO
+        ' number; an unsaved edit keeps its own.
         If Not Application.OpenForms.OfType(Of frmEntry).Any Then
+            stateEntry = "new"
+            SONumber = ""
             frmEntry.Show()
         Else
             If frmEntry.btnSave.Enabled Then
@@ -22,6 +22,8 @@ Public Class frmSearch
                 frmEntry.btnSave.Select()
                 Call ShowMessageBox("CANCELEDIT", "", "")
             Else
+                stateEntry = "new"
+                SONumber = ""
                 If frmEntry.WindowState = FormWindowState.Minimized Then frmEntry.WindowState = FormWindowState.Normal
                 frmEntry.Activate()
                 frmEntry.ComboBoxBinding()
@@ -304,18 +306,16 @@ Public Class frmSearch
     Private Sub dgvSearch_DoubleClick(sender As Object, e As EventArgs) Handles dgvSearch.DoubleClick
         If dgvSearch.Rows.Count > 0 Then
             showWarning = True
-            ' The state is reset first, so the edit check below depends only on the entry screen
-            ' being open with Save enabled.
-            stateEntry = "search"
-            stateList = "search"
-            btnFlag(Me)
             ' And binds tighter than Or, so the Save check and the open-form check are tested
-            ' together.
+            ' together. An unsaved edit keeps its state; only an order that is opened resets it.
             If stateEntry = "edit" Or stateEntry = "new" Or frmEntry.btnSave.Enabled = True And Application.OpenForms.OfType(Of frmEntry).Any Then
                 frmEntry.Activate()
                 frmEntry.btnSave.Select()
                 Call ShowMessageBox("CANCELEDIT", "", "")
             Else
+                stateEntry = "search"
+                stateList = "search"
+                btnFlag(Me)
                 ' The filter radios are copied to the entry screen before the order is loaded.
                 If RbCommercial.Checked Then
                     frmEntry.RbCommercial.Checked = True

@@ -78,6 +78,23 @@ Public Class OrderTests
     End Sub
 
     <Fact>
+    Public Sub SearchWindowLeavesAnUnsavedEditAlone()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = OpenOrder(search, "SO26120001")
+                               entry.btnEdit.PerformClick()
+                               entry.TxtNote.Text = "Edited"
+                               search.btnNew.PerformClick()
+                               Ui.Raise(search.dgvSearch, "OnDoubleClick")
+                               entry.btnSave.PerformClick()
+                           End Sub)
+        Assert.Equal({"WARNING: SLS008 - Please Save or Cancel first!", "WARNING: SLS008 - Please Save or Cancel first!",
+                      "INFORMATION: SLS011 - Data has been updated."}, run.Messages)
+        Assert.Equal("Edited", TestDb.Value("SELECT Note FROM SLS_Order"))
+    End Sub
+
+    <Fact>
     Public Sub ChangeByAnotherUserRefusesTheSave()
         TestDb.Reset()
         TestDb.AddOrder("SO26120001", "C001", 50000000)
