@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ''' <summary>
 ''' Sales-order reads, the SQL text of order writes, and the upload checks. The members that return
 ''' SQL text are run by their callers (alone or in a batch), so values go into that text as literals

@@ -1,5 +1,3 @@
-Imports CrystalDecisions.CrystalReports.Engine
-
 ''' <summary>The order's report through the Crystal Reports stand-in.</summary>
 Public Class PreviewTests
     Private Shared ReadOnly Layout As String = IO.Path.Combine(Application.StartupPath, "Reports", "SL01SlsOrd-report.rpt")

@@ -1,5 +1,3 @@
-Imports SL01
-
 ''' <summary>Starting the program, the login log, and the data access and messages it rests on.</summary>
 Public Class StartTests
 

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>The tests' own access to the database behind the SQL Server stand-in.</summary>
 Public Module TestDb
     Public ReadOnly ConnectionString As String = "Server=" & Ui.Server & ";initial Catalog=" & Ui.Database & ";User ID=sa;Password=sa"

@@ -1,5 +1,3 @@
-Imports ClosedXML.Excel
-
 ''' <summary>Sales orders uploaded from an Excel workbook in the SO template, with the result window.</summary>
 Public Class UploadTests
     Private Shared ReadOnly HeaderTitles() As Object = {"Batch No", "Commercial", "Kanban", "SO Date", "Handling Class", "Customer", "Sales PIC",
