@@ -149,7 +149,7 @@ Module mdl
             ' before the comma is passed on as the server name.
             Dim serverParts() As String = Split(strServerName, ",")
             dataAccess.SetServerName(serverParts(0))
-            My.Forms.frmSearch.ShowDialog()
+            Application.Run(My.Forms.frmSearch)
         End If
     End Sub
 
