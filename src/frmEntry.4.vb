@@ -59,6 +59,7 @@ Partial Public Class frmEntry
             .txtMill.Text = GridDetail.CurrentRow.Cells("colMill").Value.ToString.Trim
             .txtCommodity.Text = GridDetail.CurrentRow.Cells("colCommodity").Value.ToString.Trim
             .txtSpecCd.Text = GridDetail.CurrentRow.Cells("colSpecCd").Value.ToString.Trim
+            .txtCoatCd.Text = GridDetail.CurrentRow.Cells("colCoatCd").Value.ToString.Trim
             .txtSpec.Text = GridDetail.CurrentRow.Cells("colSpec").Value.ToString.Trim
             .txtCoating.Text = GridDetail.CurrentRow.Cells("colCoating").Value.ToString.Trim
             ' When the row has no coating but has a product number, the coating code is looked up
@@ -278,6 +279,7 @@ Partial Public Class frmEntry
             .txtMill.Text = GridDetail.CurrentRow.Cells("colMill").Value.ToString.Trim
             .txtCommodity.Text = GridDetail.CurrentRow.Cells("colCommodity").Value.ToString.Trim
             .txtSpecCd.Text = GridDetail.CurrentRow.Cells("colSpecCd").Value.ToString.Trim
+            .txtCoatCd.Text = GridDetail.CurrentRow.Cells("colCoatCd").Value.ToString.Trim
             .txtSpec.Text = GridDetail.CurrentRow.Cells("colSpec").Value.ToString.Trim
             .txtCoating.Text = GridDetail.CurrentRow.Cells("colCoating").Value.ToString.Trim
             If (.txtCoating.Text.Trim = "" And .txtProductNo.Text.Trim <> "") Then

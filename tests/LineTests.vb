@@ -64,13 +64,13 @@ Public Class LineTests
     <Fact>
     Public Sub CopyAddsANewLineAndRemoveTakesItOut()
         TestDb.Reset()
-        Dim copySeq, copyQty, copyDate As String
+        Dim copySeq, copyQty, copyDate, copyCoating As String
         Dim afterCopy, afterRemove As Integer
         Dim totalAfterCopy, totalAfterRemove As String
         Ui.Start(Sub(run, search)
                      Dim entry = NewOrder(search)
-                     FillHeader(entry)
-                     AddLine(run, entry, "100001", "100")
+                     FillHeader(entry, handlingClass:="O")
+                     AddLine(run, entry, "100003", "100")
                      run.When("frmAddEditDetail", Sub(f)
                                                       Dim line = CType(f, frmAddEditDetail)
                                                       copySeq = line.txtSOSeqNo.Text
@@ -81,6 +81,7 @@ Public Class LineTests
                                                   End Sub)
                      entry.BtnCopy.PerformClick()
                      afterCopy = entry.GridDetail.Rows.Count
+                     copyCoating = Cell(entry, 1, "colCoatCd")
                      totalAfterCopy = entry.TxtSumAmount.Text
                      entry.GridDetail.ClearSelection()
                      entry.GridDetail.Rows(1).Selected = True
@@ -92,9 +93,10 @@ Public Class LineTests
         Assert.Equal("", copyQty)
         Assert.Equal("/  /", copyDate)
         Assert.Equal(2, afterCopy)
-        Assert.Equal("39,750,000.00", totalAfterCopy)
+        Assert.Equal("Z12", copyCoating)
+        Assert.Equal("14,250,000.00", totalAfterCopy)
         Assert.Equal(1, afterRemove)
-        Assert.Equal("26,500,000.00", totalAfterRemove)
+        Assert.Equal("9,500,000.00", totalAfterRemove)
     End Sub
 
     <Fact>

@@ -43,6 +43,7 @@ Public Class OrderTests
     Public Sub OpenedOrderIsEditedAndSavedWithANewTimestamp()
         TestDb.Reset()
         TestDb.AddOrder("SO26120001", "C001", 50000000)
+        TestDb.Exec("UPDATE SLS_Order_Detail SET CoatingCode = 'Z12'")
         Dim before = TestDb.Value("SELECT Timestamp FROM SLS_Order WHERE SONo = 'SO26120001'")
         Dim customer, runNo, balance, created, lineQty As String
         Dim readOnlyNote As Boolean
@@ -74,6 +75,7 @@ Public Class OrderTests
         Assert.Equal("20", lineQty)
         Assert.Equal("Deliver in two trucks", TestDb.Value("SELECT Note FROM SLS_Order WHERE SONo = 'SO26120001'"))
         Assert.Equal(5300000D, CDec(TestDb.Value("SELECT Amount FROM SLS_Order_Detail WHERE SONo = 'SO26120001'")))
+        Assert.Equal("Z12", TestDb.Value("SELECT CoatingCode FROM SLS_Order_Detail WHERE SONo = 'SO26120001'"))
         Assert.NotEqual(before, TestDb.Value("SELECT Timestamp FROM SLS_Order WHERE SONo = 'SO26120001'"))
     End Sub
 
