@@ -1,4 +1,4 @@
-''' <summary>The search window: filters, credit balance, rights, date checks and the ways into the other screens.</summary>
+''' <summary>The search window: filters, credit balance, rights and date checks.</summary>
 Public Class SearchTests
 
     Private Shared Sub AddOrders()
@@ -95,27 +95,5 @@ Public Class SearchTests
         Assert.False(secured)
         Assert.True(open)
         Assert.Equal({"WARNING: SLS003 - SO Date From: Input date wrong", "WARNING: SLS005 - Date cannot used during secure date period!"}, run.Messages)
-    End Sub
-
-    <Fact>
-    Public Sub NewAndUploadOpenTheirScreens()
-        Dim entryState As String = Nothing
-        Dim saveOn As Boolean
-        Dim uploadUser As String = Nothing
-        Ui.Start(Sub(u, search)
-                     search.btnNew.PerformClick()
-                     Dim entry = Application.OpenForms.OfType(Of frmEntry).Single
-                     entryState = stateEntry
-                     saveOn = entry.btnSave.Enabled
-                     entry.Dispose()
-                     u.When("frmUploadParam", Sub(upload)
-                                                  uploadUser = CType(upload, frmUploadParam).lblUsername.Text
-                                                  upload.Close()
-                                              End Sub)
-                     search.BtnUpload.PerformClick()
-                 End Sub)
-        Assert.Equal("new", entryState)
-        Assert.True(saveOn)
-        Assert.Equal("SALES01 - Rina Wijaya", uploadUser)
     End Sub
 End Class

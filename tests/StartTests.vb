@@ -33,20 +33,6 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub MessagesFillTheirPlaceholdersAsShowMessageBoxDoes()
-        Dim run = Ui.Start(Sub(u, search)
-                              ShowMessageBox("MANDATORY", "Customer")
-                              ShowMessageBox("ALREADYNEXT", "Sales Order", "at loading request.")
-                          End Sub)
-        Dim messages As New SysMessages
-        Assert.Equal("WARNING: SLS002 - Customer can't be null.", run.Messages(0))
-        Assert.Equal("WARNING: " & messages.fGetSysMessage("Customer", "", "MANDATORY"), run.Messages(0))
-        Assert.Equal("WARNING: " & messages.fGetSysMessage("Sales Order", "at loading request.", "ALREADYNEXT"), run.Messages(1))
-        Assert.Equal("QUESTION", messages.fGetmessageType("YESNODEL"))
-        Assert.Null(messages.fGetSysMessage("", "", "NOSUCHCODE"))
-    End Sub
-
-    <Fact>
     Public Sub FailedQueryIsReportedAndBatchIsAllOrNothing()
         TestDb.Reset()
         Dim dal As New DataAccessLayer

@@ -72,10 +72,13 @@ Public Class UploadTests
         Dim excelBefore = ExcelProcesses()
         Dim rows As List(Of String) = Nothing
         Dim found As Integer
+        Dim uploadUser As String = Nothing
         Dim run = Ui.Start(Sub(r, search)
+                               r.When("frmUploadParam", Sub(f) uploadUser = CType(f, frmUploadParam).lblUsername.Text)
                                rows = Upload(r, search, path)
                                found = search.dgvSearch.Rows.Count
                            End Sub)
+        Assert.Equal("SALES01 - Rina Wijaya", uploadUser)
         Assert.Equal("INFORMATION: SLS010 - Data has been added.", run.LastMessage)
         Assert.Equal({"[Header] Success insert data with SONo =" & prefix & "0001",
                       "[Detail] Success insert detail data with SONo =" & prefix & "0001 SeqNo :1",

@@ -60,7 +60,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>The block from A1 to the last used row and column.</summary>
+        ''' <summary>Cell A1 only, not the used block: its one caller replaces it at once.</summary>
         Public ReadOnly Property UsedRange As Range
             Get
                 Return New Range(sheet, 1, 1)

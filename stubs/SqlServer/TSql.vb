@@ -118,20 +118,6 @@ Public Module TSql
         Return -1
     End Function
 
-    ' T-SQL session options (SET NOCOUNT ON, SET DATEFORMAT dmy, ...): index of their last token, or -1.
-    Function SetOptionEnd(t As List(Of Tok), k As Integer) As Integer
-        Dim i = NextSig(t, k)
-        If i < 0 OrElse t(i).K <> "W"c Then Return -1
-        If "dateformat language datefirst".Split(" "c).Contains(t(i).Lw()) Then Return NextSig(t, i)
-        Do
-            If i < 0 Then Return -1
-            Dim w = t(i).Lw()
-            If w = "on" OrElse w = "off" Then Return i
-            If Not (t(i).K = "W"c OrElse t(i).T = ",") Then Return -1
-            i = NextSig(t, i)
-        Loop
-    End Function
-
     ' Does word w (at depth 0) begin a new statement, given the current statement's first word?
     Function StartsNew(w As String, first As String, seenMain As Boolean, prev As String) As Boolean
         If first = "create" OrElse first = "alter" OrElse first = "do" Then Return False
@@ -168,10 +154,6 @@ Public Module TSql
                     res.Add(cur) : cur = New List(Of Tok) : first = Nothing
                 End If
                 If first Is Nothing Then
-                    If w = "set" Then
-                        Dim e = SetOptionEnd(toks, k)
-                        If e >= 0 Then k = e + 1 : Continue While
-                    End If
                     first = w : seenMain = False
                 ElseIf "select values insert update delete".Split(" "c).Contains(w) Then
                     seenMain = True
@@ -207,39 +189,6 @@ Public Module TSql
                 End If
             Next
         Next
-    End Sub
-
-    ' EXEC name args -> CALL name(args); @p = v -> p => v
-    Sub ExecToCall(t As List(Of Tok))
-        Dim s = NextSig(t, -1)
-        If s < 0 OrElse (t(s).Lw() <> "exec" AndAlso t(s).Lw() <> "execute") Then Return
-        t(s).T = "CALL"
-        Dim i = NextSig(t, s)
-        If i >= 0 AndAlso t(i).K = "V"c AndAlso NextSig(t, i) >= 0 AndAlso t(NextSig(t, i)).T = "=" Then
-            Dim e = NextSig(t, i) : t(i).Blank() : t(e).Blank() : i = NextSig(t, e)
-        End If
-        If i < 0 Then Return
-        Dim last = i
-        While NextSig(t, last) >= 0 AndAlso t(NextSig(t, last)).T = "." AndAlso NextSig(t, NextSig(t, last)) >= 0
-            last = NextSig(t, NextSig(t, last))
-        End While
-        For x = i + 1 To last
-            If Not t(x).Sig() Then t(x).Blank()
-        Next
-        t(last).After &= "("
-        Dim argStart = True, depth = 0, lastSig = last
-        For x = last + 1 To t.Count - 1
-            If Not t(x).Sig() Then Continue For
-            If t(x).T = "(" Then depth += 1
-            If t(x).T = ")" Then depth -= 1
-            If argStart AndAlso t(x).K = "V"c Then
-                Dim e = NextSig(t, x)
-                If e >= 0 AndAlso t(e).T = "=" Then t(x).T = t(x).T.TrimStart("@"c) : t(e).T = "=>"
-            End If
-            argStart = (depth = 0 AndAlso t(x).T = ",")
-            lastSig = x
-        Next
-        t(lastSig).After &= ")"
     End Sub
 
     ' One SELECT: TOP n -> LIMIT n at the end of its query; select items "Alias = expr" -> "expr AS Alias".
@@ -309,7 +258,6 @@ Public Module TSql
         Next
         For Each st In SplitStatements(toks)
             DropHints(st)
-            ExecToCall(st)
             For k = 0 To st.Count - 1
                 If st(k).Lw() = "select" Then FixSelect(st, k)
             Next

@@ -10,10 +10,6 @@ create or replace function public.getdate() returns timestamp
 create or replace function public.len(text) returns integer
   language sql immutable as $$ select length(rtrim($1, ' ')) $$;
 
--- ISNULL(a, b)
-create or replace function public.isnull(anycompatible, anycompatible) returns anycompatible
-  language sql immutable as $$ select coalesce($1, $2) $$;
-
 -- string + string (NULL if either side is NULL, as in T-SQL)
 create or replace function public.tsql_concat(text, text) returns text
   language sql immutable as $$ select $1 || $2 $$;
