@@ -160,7 +160,8 @@ Public Class frmAddEditDetail
 
             ' Totals are recomputed before the credit check so that the check sees this line. The
             ' grid row is already written when the check runs. If the check fails, the dialog
-            ' stays open and the row stays in the grid.
+            ' stays open, and a row that was added is taken out again so that a retry or Cancel
+            ' does not leave it in the grid.
             frmEntry.HitungTotalDetail()
 
             If frmEntry.CheckCustomerCreditBalance(getCode(frmEntry.CbCustomer.Text)) Then
@@ -182,6 +183,9 @@ Public Class frmAddEditDetail
                 ' The material picker is closed together with this dialog.
                 frmAddDetail.Close()
                 Me.Close()
+            ElseIf stateList <> "edit" Then
+                frmEntry.GridDetail.Rows.RemoveAt(frmEntry.GridDetail.Rows.Count - 1)
+                frmEntry.HitungTotalDetail()
             End If
         End If
     End Sub
@@ -803,14 +807,14 @@ Public Class frmAddEditDetail
         End If
     End Sub
     Private Sub cmbDestination_Validated(sender As Object, e As EventArgs) Handles cmbDestination.Validated
-        If (validateComboBox(cmbDestination, "ShipToLocation", "Ship_To_Location")) Then
+        If validateForm AndAlso validateComboBox(cmbDestination, "ShipToLocation", "Ship_To_Location") Then
             cmbLocation.Select()
         End If
 
     End Sub
 
     Private Sub cmbUom_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbUom.Validated
-        If cmbUom.Text.Trim <> "" Then
+        If validateForm And cmbUom.Text.Trim <> "" Then
             If validateComboBoxLookUp(cmbUom, "Uom", "MST_UOM") Then
                 If cmbUom.SelectedValue = "SH" And txtQty.Text <> "" And txtWeightSheet.Text <> "" Then
                     Dim Weight As Double
@@ -832,7 +836,8 @@ Public Class frmAddEditDetail
 
     ''' <summary>
     ''' "####0" has no decimal places, so entering the box rounds the value. Example: 1234.56 shows
-    ''' as 1235. The matching Enter handlers for weight, price and amount do the same.
+    ''' as 1235. The weight's Enter handler does the same; price and amount keep their decimals and
+    ''' only lose the thousands separators.
     ''' </summary>
     Private Sub txtQty_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtQty.Enter
         If txtQty.Text.Trim <> "" Then
@@ -854,7 +859,7 @@ Public Class frmAddEditDetail
         If txtPrice.Text.Trim <> "" Then
             Dim price As Double
             price = CDbl(txtPrice.Text)
-            txtPrice.Text = price.ToString("####0")
+            txtPrice.Text = price.ToString("####0.#######")
         End If
     End Sub
 
@@ -862,7 +867,7 @@ Public Class frmAddEditDetail
         If txtAmount.Text.Trim <> "" Then
             Dim amount As Double
             amount = CDbl(txtAmount.Text)
-            txtAmount.Text = amount.ToString("####0")
+            txtAmount.Text = amount.ToString("####0.###")
         End If
     End Sub
 
@@ -1012,7 +1017,7 @@ Public Class frmAddEditDetail
         If validateForm Then
             If frmEntry.RbCommercial.Checked Then
                 If txtPrice.Text.Trim <> "" Then
-                    If CInt(txtPrice.Text.Trim) = 0 Then
+                    If CDbl(txtPrice.Text.Trim) = 0 Then
                         ShowMessageBox("MANDATORY", "Price", "")
                         txtPrice.Select()
                     Else

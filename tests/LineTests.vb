@@ -62,6 +62,28 @@ Public Class LineTests
     End Sub
 
     <Fact>
+    Public Sub FractionalPriceAndAmountKeepTheirDecimals()
+        TestDb.Reset()
+        Dim price, amount As String
+        Ui.Start(Sub(run, search)
+                     Dim entry = NewOrder(search)
+                     FillHeader(entry)
+                     AddLine(run, entry, "100001", "3", Sub(line)
+                                                            ' A price is typed, then the user tabs back into it and on through the amount.
+                                                            Type(line.txtPrice, "1000.5")
+                                                            For Each box As TextBox In {line.txtPrice, line.txtAmount}
+                                                                Ui.Raise(box, "OnEnter")
+                                                                Ui.Raise(box, "OnValidated")
+                                                            Next
+                                                        End Sub)
+                     price = Cell(entry, 0, "colPrice")
+                     amount = Cell(entry, 0, "colAmount")
+                 End Sub)
+        Assert.Equal("1,000.50", price)
+        Assert.Equal("3,001.50", amount)
+    End Sub
+
+    <Fact>
     Public Sub CopyAddsANewLineAndRemoveTakesItOut()
         TestDb.Reset()
         Dim copySeq, copyQty, copyDate, copyCoating As String
@@ -147,6 +169,38 @@ Public Class LineTests
         Assert.False(noBalance)
         Assert.Equal({"WARNING: SLS020 - Customer balanced credit limit is below 20%!",
                       "WARNING: SLS019 - Customer credit limit not found!",
+                      "WARNING: SLS018 - Customer doesn't have balanced! Please finish any outstanding invoice first!"}, run.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LineRefusedByTheCreditCheckIsNotKept()
+        TestDb.Reset()
+        Dim lines As Integer = -1
+        Dim total As String
+        Dim run = Ui.Start(Sub(r, search)
+                               Dim entry = NewOrder(search)
+                               FillHeader(entry)
+                               ' Meanwhile another user's order takes most of the customer's limit.
+                               TestDb.AddOrder("SO26110001", "C001", 480000000, soDate:="2026-11-20")
+                               r.When("frmAddDetail", Sub(f)
+                                                          CType(f, frmAddDetail).btnFind.PerformClick()
+                                                          Ui.Raise(CType(f, frmAddDetail).dgvDetail, "OnDoubleClick")
+                                                      End Sub)
+                               r.When("frmAddEditDetail", Sub(f)
+                                                              Dim line = CType(f, frmAddEditDetail)
+                                                              FillLine(line, "100")
+                                                              line.btnOK.PerformClick()
+                                                              line.btnOK.PerformClick()
+                                                              line.btnCancel.PerformClick()
+                                                              CloseLookup(r)
+                                                          End Sub)
+                               entry.btnAdd.PerformClick()
+                               lines = entry.GridDetail.Rows.Count
+                               total = entry.TxtSumAmount.Text
+                           End Sub)
+        Assert.Equal(0, lines)
+        Assert.Equal("0.00", total)
+        Assert.Equal({"WARNING: SLS018 - Customer doesn't have balanced! Please finish any outstanding invoice first!",
                       "WARNING: SLS018 - Customer doesn't have balanced! Please finish any outstanding invoice first!"}, run.Messages)
     End Sub
 
