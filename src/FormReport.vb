@@ -15,4 +15,10 @@ Public Class FormReport
             CRViewer.Show()
         End If
     End Sub
+
+    Private Sub FormReport_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The report that Load opened is closed with the form, so the engine lets go of it; the next
+        ' Load opens a new one.
+        If Not IsNothing(mdl.SONumber) Then CType(CRViewer.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument).Close()
+    End Sub
 End Class

@@ -303,7 +303,7 @@ Partial Public Class frmEntry
                 If TxtDelTol.Text.Trim.Length > 0 Then
                     ' Only values below 100 are accepted. For example, 99 moves on, while 100
                     ' shows the message and keeps focus here.
-                    If CType(TxtDelTol.Text.Trim, Integer) < 100 Then
+                    If CType(TxtDelTol.Text.Trim, Decimal) < 100 Then
                         If stateEntry = "new" Then
                             btnAdd.Select()
                         ElseIf stateEntry = "edit" Then

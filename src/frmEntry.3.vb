@@ -102,6 +102,7 @@ Partial Public Class frmEntry
                     MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     DtSO = Nothing
                     transaction.Rollback()
+                    conn.Close()
                     Exit Sub
                 End Try
                 ' A missing row throws and ends in the outer Catch. A DBNull number becomes "",
@@ -111,6 +112,7 @@ Partial Public Class frmEntry
                 ' Nothing from the trial run is kept. The lines below are keyed by this number, so
                 ' they only match the header if replaying the statement yields the same SONumber.
                 transaction.Rollback()
+                conn.Close()
                 If GridDetail.Rows.Count > 0 And SONumber <> "" Then
                     For j As Integer = 0 To GridDetail.Rows.Count - 1
 
@@ -515,7 +517,7 @@ Partial Public Class frmEntry
                     If x = vbYes Then
                         ' Removing "_32" makes an assembly named e.g. "App_32" record the same
                         ' ModPrgID as "App".
-                        Dim SQLDeleteMaster As String = "UPDATE SLS_ORDER SET Status = 'N', ModUserID='" & CStr(strUserLogin).Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & " ', ModPrgID='" & My.Application.Info.AssemblyName.ToString.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
+                        Dim SQLDeleteMaster As String = "UPDATE SLS_ORDER SET Status = 'N', ModUserID='" & CStr(strUserLogin).Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.ToString.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
 
                         ' strCollections is shared, so earlier statements are cleared first to
                         ' keep them out of this batch.
@@ -524,7 +526,7 @@ Partial Public Class frmEntry
 
                         ' The lines are deactivated by SONo alone, so every line of the order gets
                         ' Status 'N', whatever its own state.
-                        SQLDeleteMaster = "UPDATE SLS_ORDER_Detail SET Status = 'N', ModUserID='" & CStr(strUserLogin).Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & " ', ModPrgID='" & My.Application.Info.AssemblyName.ToString.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
+                        SQLDeleteMaster = "UPDATE SLS_ORDER_Detail SET Status = 'N', ModUserID='" & CStr(strUserLogin).Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.ToString.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
                         strCollections.Add(SQLDeleteMaster)
                         DAL.executeMultiQuery(strCollections)
                         ' Only on success is the form cleared. On failure the order stays on

@@ -27,7 +27,7 @@ Dim resSet As DataTable
 strSQL = "SELECT c.WOSNo, a.* FROM SLS_Schedule_Detail a 
                   JOIN SLS_Schedule_Product b ON a.DSNo=b.DSNo and a.DSSeqNo=b.DSSeqNo
                   JOIN INV_Product_Stock c ON b.PackingNo=c.PackingNo 
-                  WHERE a.Status='Y' AND (WOSNo is not null OR WOSNo != '') AND a.SONo = '" & Replace(soNo, "'", "''") & "' AND a.SOSeqNo = '" & Replace(seqno, "'", "''") & "'"
+                  WHERE a.Status='Y' AND (WOSNo is not null AND WOSNo != '') AND a.SONo = '" & Replace(soNo, "'", "''") & "' AND a.SOSeqNo = '" & Replace(seqno, "'", "''") & "'"
 resSet = DAL.GetDataTable(strSQL)
 If resSet.Rows.Count > 0 Then
     Return True
@@ -615,9 +615,14 @@ Private Sub GridDetail_SortCompare(ByVal sender As Object, ByVal e As System.Win
                 e.SortResult = CDbl(e.CellValue1).CompareTo(CDbl(e.CellValue2))
             End If
         Case "colDlvDate"
-            e.SortResult = CDate(e.CellValue1).CompareTo(CDate(e.CellValue2))
+            ' The dates are dd/MM/yyyy text, which the program's en-US culture would read month first;
+            ' a blank date (stock lines) counts as equal to anything, as above.
+            If e.CellValue1 <> "" And e.CellValue2 <> "" Then
+                e.SortResult = Date.ParseExact(e.CellValue1, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture).CompareTo(Date.ParseExact(e.CellValue2, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture))
+            End If
         Case Else
-            e.SortResult = CStr(e.CellValue1).CompareTo(CStr(e.CellValue2))
+            ' String.Compare also takes an empty (Nothing) cell, which sorts first.
+            e.SortResult = String.Compare(CStr(e.CellValue1), CStr(e.CellValue2))
     End Select
     ' Without this the grid ignores SortResult and falls back to its own comparison.
     e.Handled = True

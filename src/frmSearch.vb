@@ -43,7 +43,7 @@ Public Class frmSearch
                 frmEntry.TxtCreditLimit.Text = "0"
                 frmEntry.TxtBalanceCL.Text = "0"
                 frmEntry.TxtBalancePercent.Text = "100.00"
-                CbSOStatus.SelectedValue = "O"
+                frmEntry.CbSOStatus.SelectedValue = "O"
                 frmEntry.TxtNote.Text = ""
                 frmEntry.CbHandlingClass.Select()
                 frmEntry.HitungTotalDetail()
@@ -264,9 +264,11 @@ Public Class frmSearch
         ' This is a Double division, so a zero limit gives infinity or NaN here, not an exception.
         calBalancePercent = (newBalanceCLx / creditlimit) * 100.0
 
-        ' For a zero limit, BCLPercent is set to 0 and not to the division result.
+        ' For a zero limit, BCLPercent and the percent shown are set to 0 and not to the division
+        ' result.
         If creditlimit = 0 Then
             BCLPercent = 0.0
+            calBalancePercent = 0.0
         Else
             BCLPercent = calBalancePercent
         End If

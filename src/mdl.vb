@@ -292,7 +292,7 @@ Module mdl
                                 If Btn.Name = "btnCancel" Or Btn.Name = "btnSave" Or Btn.Name = "btnDelete" Or Btn.Name = "btnEdit" Or Btn.Name = "lblCancel" Or Btn.Name = "lblSave" Or Btn.Name = "lblDelete" Or Btn.Name = "lblEdit" Or Btn.Name = "btnPreview" Or Btn.Name = "lblPreview" Then
                                     Btn.Enabled = False
                                     Btn.ForeColor = Color.Gray
-                                ElseIf Btn.Name = "btnNew" Or Btn.Name = "lnbNew" Then
+                                ElseIf Btn.Name = "btnNew" Or Btn.Name = "lblNew" Then
                                     Btn.Enabled = True
                                     Btn.ForeColor = Color.Black
                                 End If
@@ -510,7 +510,8 @@ Module mdl
             Next
             Return strCustCd
         Else
-            Return field.Substring(0, field.Trim.IndexOf("-") - 1)
+            ' Without a hyphen the text is the code itself.
+            Return field.Trim
         End If
     End Function
 

@@ -11,6 +11,7 @@ Public Class OrderTests
         Dim runNo As String = Nothing
         Dim lines As Integer
         Dim saveOn As Boolean = True
+        Dim connectionsBefore, connectionsAfter As Integer
         Dim run = Ui.Start(Sub(r, search)
                                Dim entry = NewOrder(search)
                                FillHeader(entry)
@@ -19,7 +20,9 @@ Public Class OrderTests
                                                                     Type(line.txtWeight, "2000")
                                                                     Ui.Raise(line.cmbUom, "OnSelectionChangeCommitted")
                                                                 End Sub)
+                               connectionsBefore = TestDb.ServerConnections()
                                entry.btnSave.PerformClick()
+                               connectionsAfter = TestDb.ServerConnections()
                                runNo = entry.TxtSORunNo.Text
                                lines = entry.GridDetail.Rows.Count
                                saveOn = entry.btnSave.Enabled
@@ -28,6 +31,8 @@ Public Class OrderTests
         Assert.Equal("0008", runNo)
         Assert.Equal(2, lines)
         Assert.False(saveOn)
+        ' The save's trial run gives its connection back to the pool.
+        Assert.Equal(connectionsBefore, connectionsAfter)
         Dim header = TestDb.Query($"SELECT * FROM SLS_Order WHERE SONo = '{prefix}0008'").Rows(0)
         Assert.Equal("C001", header("CustomerCode"))
         Assert.Equal(52100000D, CDec(header("TotalAmount")))
@@ -162,5 +167,20 @@ Public Class OrderTests
                            End Sub)
         Assert.Equal("WARNING: SLS016 - Sales Order already at loading request.", run.LastMessage)
         Assert.False(deleteOn)
+    End Sub
+
+    <Fact>
+    Public Sub StockPackingWithoutAWorkOrderIsNotProduction()
+        TestDb.Reset()
+        TestDb.AddOrder("SO26120001", "C001", 50000000)
+        TestDb.Exec("UPDATE SLS_Order SET KanbanFlag = 'N'; INSERT INTO SLS_Schedule_Detail VALUES ('DS1', 1, 'SO26120001', 1, 'Y'); " &
+                    "INSERT INTO SLS_Schedule_Product VALUES ('DS1', 1, 'PK1'); INSERT INTO INV_Product_Stock VALUES ('PK1', '')")
+        Dim deleteOn As Boolean
+        Dim run = Ui.Start(Sub(r, search)
+                               search.RbNonKanban.Checked = True
+                               deleteOn = OpenOrder(search, "SO26120001").btnDelete.Enabled
+                           End Sub)
+        Assert.Empty(run.Messages)
+        Assert.True(deleteOn)
     End Sub
 End Class

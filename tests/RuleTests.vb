@@ -8,6 +8,8 @@ Public Class RuleTests
         ' A code that holds a hyphen keeps its first two parts; "code - name" keeps the code only.
         Assert.Equal("AB", fSubString("AB - Name"))
         Assert.Equal("SPCC-SD", fSubString("SPCC-SD - Cold rolled").Trim)
+        ' A plain code is its own code.
+        Assert.Equal("CR", fSubString("CR"))
     End Sub
 
     <Fact>

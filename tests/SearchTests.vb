@@ -17,14 +17,16 @@ Public Class SearchTests
     <Fact>
     Public Sub SearchFindsOrdersWithTheirCreditBalance()
         AddOrders()
+        TestDb.Exec("UPDATE SLS_Order SET CreditLimit = 0 WHERE SONo = 'SO26110001'")
         Dim all, byCustomer, byDate As List(Of String)
-        Dim balance, percent As String
+        Dim balance, percent, noLimitPercent As String
         Ui.Start(Sub(u, search)
                      search.btnSearch.PerformClick()
                      all = Rows(search).Select(Function(r) CStr(r.Cells("colSONo").Value)).ToList
                      Dim first = Rows(search).First(Function(r) r.Cells("colSONo").Value = "SO26120001")
                      balance = first.Cells("colBalanceCL").Value
                      percent = first.Cells("colPercent").Value
+                     noLimitPercent = Rows(search).First(Function(r) r.Cells("colSONo").Value = "SO26110001").Cells("colPercent").Value
 
                      search.CbCustomer.Text = "C002 - PT Denso Indonesia"
                      search.btnSearch.PerformClick()
@@ -41,6 +43,8 @@ Public Class SearchTests
         ' 500,000,000 less the other active order (25,000,000), the scrap (10,000,000) and this order.
         Assert.Equal("415,000,000.00", balance)
         Assert.Equal("83.00", percent)
+        ' An order stored without a credit limit shows no percentage left.
+        Assert.Equal("0.00", noLimitPercent)
         Assert.Equal({"SO26110001"}, byCustomer)
         Assert.Equal({"SO26120002"}, byDate)
     End Sub

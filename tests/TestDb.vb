@@ -30,6 +30,11 @@ Public Module TestDb
         Return If(table.Rows.Count = 0, Nothing, table.Rows(0)(0))
     End Function
 
+    ''' <summary>Open client connections to the SQL Server stand-in, from this machine's TCP table (port 1433 is 0599).</summary>
+    Public Function ServerConnections() As Integer
+        Return IO.File.ReadAllLines("/proc/net/tcp").Skip(1).Select(Function(l) l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)).Count(Function(f) f(2).EndsWith(":0599") AndAlso f(3) = "01")
+    End Function
+
     ''' <summary>
     ''' An order of the customer with one line, written straight into the tables, for the screens that
     ''' read orders.

@@ -17,6 +17,12 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public Sub SetDataSource(ByVal dataSet As Object)
             DataSource = dataSet
         End Sub
+
+        ''' <summary>Lets go of the layout file and the data.</summary>
+        Public Sub Close()
+            FileName = Nothing
+            DataSource = Nothing
+        End Sub
     End Class
 
     ''' <summary>Base of the typed report classes that a report designer generates.</summary>
