@@ -60,7 +60,7 @@ Public Class frmUploadParam
         dlgOpenFile.FileName = ""
         dlgOpenFile.DefaultExt = ".xlsx"
         dlgOpenFile.Filter = "Excel Documents (*.XLSX)|*.XLSX"
-        dlgOpenFile.Multiselect = True
+        dlgOpenFile.Multiselect = False
         dlgOpenFile.RestoreDirectory = True
         dlgOpenFile.ShowDialog()
     End Sub
@@ -165,6 +165,8 @@ Public Class frmUploadParam
             End If
             If dtCL.Rows(0)("CreditLimit") IsNot DBNull.Value Then
                 creditLimit = dtCL.Rows(0)("CreditLimit").ToString.Trim
+            Else
+                creditLimit = 0
             End If
         End If
         '' Get Total Amount SO
@@ -566,6 +568,8 @@ Public Class frmUploadParam
             Dim lastSONo As String = ""
             Dim lastSeqNo As Integer = 0
             Dim dictSONo As New Dictionary(Of String, Integer)
+            ' This file's earlier orders per customer, which the database does not hold yet.
+            Dim dictCustAmt As New Dictionary(Of String, Decimal)
 
             For rowloop As Integer = 0 To dtSOH.Rows.Count - 1
                 Dim totalWeightHead As Decimal = 0
@@ -578,6 +582,7 @@ Public Class frmUploadParam
                     valCust = .Rows(rowloop).Item(5).ToString.Trim
 
                     Dim chkCL As Boolean = CheckCustomerCreditBalance(valCust)
+                    If dictCustAmt.ContainsKey(valCust) Then balanceCL -= dictCustAmt(valCust)
                     If chkCL = False Then
                         If creditLimit <= 0 Then
                             Dim dgvroWC As Integer = 0
@@ -746,6 +751,7 @@ Public Class frmUploadParam
                             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             dtInx = Nothing
                             transaction.Rollback()
+                            sqlConn.Close()
                         End Try
 
                         If dtInx IsNot Nothing AndAlso dtInx.Rows.Count > 0 Then
@@ -754,6 +760,7 @@ Public Class frmUploadParam
                             lastSeqNo = SONumber.Substring(SONumber.Length - 4)
                             dictSONo.Add(lastSONo, lastSeqNo)
                             transaction.Rollback()
+                            sqlConn.Close()
                         Else
                             Dim dgvroWC As Integer = 0
                             frmUploadError.dgvError.Rows.Add()
@@ -762,8 +769,9 @@ Public Class frmUploadParam
                             Exit Sub
                         End If
                     Else
-                        Dim numSONoX As String = SONumber.Substring(0, SONumber.Length - 4)
-                        Dim numSeqNox As String = SONumber.Substring(SONumber.Length - 4)
+                        ' The next number of this header's own month, which need not be the last one's.
+                        Dim numSONoX As String = lastSONo.Trim.ToUpper
+                        Dim numSeqNox As String = dictSONo(numSONoX)
                         Dim sqno As Integer = CInt(numSeqNox) + 1
                         dictSONo(lastSONo.Trim.ToUpper) = sqno
                         numSeqNox = sqno.ToString("D4")
@@ -1143,6 +1151,7 @@ Public Class frmUploadParam
                             dgvrowcount += 1
                         End With
                     Next
+                    dictCustAmt(valCust) = If(dictCustAmt.ContainsKey(valCust), dictCustAmt(valCust), 0) + totalAmtHead
                     If creditLimit > 0 Then
                         balancePercent = Math.Round((balanceCL / creditLimit) * 100, 3, MidpointRounding.ToEven)
                     End If
@@ -1174,6 +1183,7 @@ Public Class frmUploadParam
             End If
 
         Catch ex As Exception
+            If Not proc.HasExited Then proc.Kill()
             frmUploadError.dgvError.Rows.Clear()
             frmUploadError.txtFileName.Text = excelPath.ToString
             frmUploadError.Show()

@@ -6,12 +6,12 @@ Public Class UploadTests
         "Plant", "Model", "Maker", "Mill", "Commodity", "Spec", "Coating", "Oiling", "Thick", "Width", "Length 1", "Length 2", "Qty", "Weight",
         "UOM", "Unit Price", "Amount", "Delivery Date", "Delivery Time", "Remark"}
 
-    Private Shared Function Header(ByVal batch As Integer, ByVal customer As String) As Object()
-        Return {batch, "Y", "Y", Date.Today.ToString("dd'/'MM'/'yyyy"), "C", customer, "E0001", "T1", "F01", "N30", "IDR", "PO-XL-" & batch, 0, "Uploaded"}
+    Private Shared Function Header(ByVal batch As Integer, ByVal customer As String, Optional ByVal soDate As Date = Nothing) As Object()
+        Return {batch, "Y", "Y", If(soDate = Nothing, Date.Today, soDate).ToString("dd'/'MM'/'yyyy"), "C", customer, "E0001", "T1", "F01", "N30", "IDR", "PO-XL-" & batch, 0, "Uploaded"}
     End Function
 
-    Private Shared Function Line(ByVal batch As Integer, ByVal seq As Integer, ByVal product As String, ByVal qty As Object, ByVal weight As Object, ByVal uom As String, ByVal price As Double, ByVal amount As Double) As Object()
-        Return {batch, seq, "CKR1", product, "", "", "JKT", "JKT1", "", "", "", "", "", "", "", "", "", "", "", qty, weight, uom, price, amount, InTenDays, "08:00", ""}
+    Private Shared Function Line(ByVal batch As Integer, ByVal seq As Integer, ByVal product As String, ByVal qty As Object, ByVal weight As Object, ByVal uom As String, ByVal price As Double, ByVal amount As Double, Optional ByVal place As String = "CKR1") As Object()
+        Return {batch, seq, place, product, "", "", "JKT", "JKT1", "", "", "", "", "", "", "", "", "", "", "", qty, weight, uom, price, amount, InTenDays, "08:00", ""}
     End Function
 
     ''' <summary>A workbook in the SO template: headers, the "Seq No" row, then lines.</summary>
@@ -90,6 +90,41 @@ Public Class UploadTests
         Assert.Equal(1869D, CDec(TestDb.Value($"SELECT Weight FROM SLS_Order_Detail WHERE SONo = '{prefix}0001' AND SOSeqNo = 1")))
         Assert.Equal(1, TestDb.Query($"SELECT * FROM SLS_Order_Detail WHERE SONo = '{prefix}0002'").Rows.Count)
         Assert.Equal(excelBefore, ExcelProcesses())
+    End Sub
+
+    <Fact>
+    Public Sub OrdersOfTwoMonthsKeepTheirOwnLines()
+        TestDb.Reset()
+        Dim lastMonth As Date = Date.Today.AddDays(-Date.Today.Day)
+        Dim path = Workbook({Header(1, "C001"), Header(2, "C001", lastMonth), Header(3, "C001"), Header(4, "C001", lastMonth)},
+                            {Line(1, 1, "100001", 1, "", "SH", 265000, 265000), Line(2, 1, "100001", 2, "", "SH", 265000, 530000),
+                             Line(3, 1, "100001", 3, "", "SH", 265000, 795000), Line(4, 1, "100001", 4, "", "SH", 265000, 1060000)})
+        Ui.Start(Sub(r, search) Upload(r, search, path))
+        Dim orders = TestDb.Query("SELECT o.CustPONo, o.TotalAmount, d.Amount FROM SLS_Order o JOIN SLS_Order_Detail d ON d.SONo = o.SONo ORDER BY o.CustPONo")
+        Assert.Equal({"PO-XL-1 265000 265000", "PO-XL-2 530000 530000", "PO-XL-3 795000 795000", "PO-XL-4 1060000 1060000"},
+                     orders.Rows.Cast(Of DataRow).Select(Function(o) $"{o(0)} {CDec(o(1)):0} {CDec(o(2)):0}"))
+        Assert.Equal(4, TestDb.Query("SELECT * FROM SLS_Order_Detail").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CreditLimitCountsTheFilesEarlierOrdersAndEachCustomersOwnLimit()
+        TestDb.Reset()
+        ' Each order fits the limit of 500,000,000 alone; together they do not.
+        Dim together = Workbook({Header(1, "C001"), Header(2, "C001")}, {Line(1, 1, "100001", 1000, "", "SH", 265000, 265000000), Line(2, 1, "100001", 1000, "", "SH", 265000, 265000000)})
+        Dim noLimit = Workbook({Header(1, "C001"), Header(2, "C003")}, {Line(1, 1, "100001", 1, "", "SH", 265000, 265000), Line(2, 1, "100001", 1, "", "SH", 265000, 265000, place:="SBY1")})
+        Dim togetherRows, noLimitRows As List(Of String)
+        TestDb.Exec("UPDATE MST_Customer SET CreditLimit = NULL WHERE CustomerCode = 'C003'")
+        Try
+            Ui.Start(Sub(r, search)
+                         togetherRows = Upload(r, search, together)
+                         noLimitRows = Upload(r, search, noLimit)
+                     End Sub)
+        Finally
+            TestDb.Exec("UPDATE MST_Customer SET CreditLimit = 0 WHERE CustomerCode = 'C003'")
+        End Try
+        Assert.Contains(" [Upload data failed] Balance Creadit Limit Customer already Exceed.", togetherRows)
+        Assert.Contains(" [Upload data failed] Customer code: C003 does not have Credit Limit.", noLimitRows)
+        Assert.Equal(0, TestDb.Query("SELECT * FROM SLS_Order").Rows.Count)
     End Sub
 
     <Fact>
