@@ -219,8 +219,9 @@ Partial Public Class frmEntry
                 ' edit is refused. A missing order throws at Rows(0) and lands in the outer Catch.
                 DtTSO = ifc.GetCurrentSOData(SONumber)
                 ' Both sides must be turned into text with the same encoding, or equal timestamps
-                ' would not compare equal.
-                Dim strTS As String = System.Text.Encoding.Default.GetString(DtTSO.Rows(0)("Timestamp"))
+                ' would not compare equal. Latin-1 gives every byte a character of its own, so
+                ' different timestamps never read the same (as bytes from 0x80 do in UTF-8).
+                Dim strTS As String = System.Text.Encoding.GetEncoding("iso-8859-1").GetString(DtTSO.Rows(0)("Timestamp"))
                 If strTS.Equals(strTimeStamp) Then
                     If RbCommercial.Checked = True Then
                         strTypeCode = "C"
@@ -509,7 +510,7 @@ Partial Public Class frmEntry
                 DtTSO = ifc.GetCurrentSOData(SONumber)
                 ' Same timestamp check as in an edit: if another user changed the order since it
                 ' was loaded, the delete is refused.
-                Dim strTS As String = System.Text.Encoding.Default.GetString(DtTSO.Rows(0)("Timestamp"))
+                Dim strTS As String = System.Text.Encoding.GetEncoding("iso-8859-1").GetString(DtTSO.Rows(0)("Timestamp"))
 
                 If strTS.Equals(strTimeStamp) Then
                     Dim x As String

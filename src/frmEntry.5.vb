@@ -138,7 +138,7 @@ Partial Public Class frmEntry
         dtCurrSO = ifc.GetCurrentSOData(SONumber)
         dtCurrSODetail = ifc.GetCurrentSODetailData(SONumber)
         If dtCurrSO.Rows.Count > 0 Then
-            strTimeStamp = Encoding.Default.GetString(CType(dtCurrSO.Rows(0)("Timestamp"), Byte()))
+            strTimeStamp = Encoding.GetEncoding("iso-8859-1").GetString(CType(dtCurrSO.Rows(0)("Timestamp"), Byte()))
 
             If dtCurrSO.Rows(0).Item("CommercialFlag").ToString.Trim = "C" Then         'SO Type
                 RbCommercial.Checked = True

@@ -104,6 +104,8 @@ Public Class OrderTests
     <Fact>
     Public Sub ChangeByAnotherUserRefusesTheSave()
         TestDb.Reset()
+        ' A database that has seen some updates: the row versions end in bytes above 0x7F.
+        TestDb.Exec("SELECT setval('dbo.rowversion_seq', 200)")
         TestDb.AddOrder("SO26120001", "C001", 50000000)
         Dim run = Ui.Start(Sub(r, search)
                                Dim entry = OpenOrder(search, "SO26120001")
