@@ -1,6 +1,39 @@
 Partial Class frmEntry
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents pnlEntry As System.Windows.Forms.Panel
+    Friend WithEvents TxtSumAmount As System.Windows.Forms.TextBox
+    Friend WithEvents TxtSumWeight As System.Windows.Forms.TextBox
+    Friend WithEvents CbCustomer As System.Windows.Forms.ComboBox
+    Friend WithEvents CbTax As System.Windows.Forms.ComboBox
+    Friend WithEvents CbHandlingClass As System.Windows.Forms.ComboBox
+    Friend WithEvents CbSOStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents gbDetail As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents lblRemove As System.Windows.Forms.Label
+    Friend WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents lblAdd As System.Windows.Forms.Label
+    Friend WithEvents GridDetail As System.Windows.Forms.DataGridView
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents CbSettleTerm As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents pnlStatus As System.Windows.Forms.Panel
+    Friend WithEvents TxtStatus As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TxtContact As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents TxtSumQty As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents CbFacility As System.Windows.Forms.ComboBox
     Friend WithEvents CbCurrency As System.Windows.Forms.ComboBox
     Friend WithEvents Label25 As System.Windows.Forms.Label
     Friend WithEvents TxtPONo As System.Windows.Forms.TextBox
@@ -25,7 +58,6 @@ Partial Class frmEntry
     Friend WithEvents RbNonKanban As System.Windows.Forms.RadioButton
     Friend WithEvents CbPIC As System.Windows.Forms.ComboBox
     Friend WithEvents Label34 As System.Windows.Forms.Label
-    Friend WithEvents Panel9 As System.Windows.Forms.Panel
     Friend WithEvents RbStock As System.Windows.Forms.RadioButton
     Friend WithEvents DtSODate As System.Windows.Forms.DateTimePicker
     Friend WithEvents TxtSODate As System.Windows.Forms.MaskedTextBox
@@ -34,30 +66,4 @@ Partial Class frmEntry
     Friend WithEvents CbSOYear As System.Windows.Forms.ComboBox
     Friend WithEvents CBSOMonth As System.Windows.Forms.ComboBox
     Friend WithEvents TxtSORunNo As System.Windows.Forms.TextBox
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents lblCurrentTime As System.Windows.Forms.Label
-    Friend WithEvents lblUsername As System.Windows.Forms.Label
-    Friend WithEvents colSONo As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colSeqNo As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colProductNo As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colDlvDate As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colDeliveryTime As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colDlvLocation As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colLocation As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colPlant As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colPartNo As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colPartName As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colModel As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colMaker As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colMill As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colCommodity As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colSpecCd As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colSpec As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colCoating As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colCoatCd As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colOiling As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colThick As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colWidth As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colLength1 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colLength2 As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class

@@ -17,33 +17,6 @@ Partial Class frmEntry
     Friend WithEvents pnlHeader As System.Windows.Forms.Panel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents lblProgramName As System.Windows.Forms.Label
-    Friend WithEvents pnlEntry As System.Windows.Forms.Panel
-    Friend WithEvents TxtSumAmount As System.Windows.Forms.TextBox
-    Friend WithEvents TxtSumWeight As System.Windows.Forms.TextBox
-    Friend WithEvents CbCustomer As System.Windows.Forms.ComboBox
-    Friend WithEvents CbTax As System.Windows.Forms.ComboBox
-    Friend WithEvents CbHandlingClass As System.Windows.Forms.ComboBox
-    Friend WithEvents CbSOStatus As System.Windows.Forms.ComboBox
-    Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents gbDetail As System.Windows.Forms.GroupBox
-    Friend WithEvents btnAdd As System.Windows.Forms.Button
-    Friend WithEvents lblRemove As System.Windows.Forms.Label
-    Friend WithEvents btnRemove As System.Windows.Forms.Button
-    Friend WithEvents lblAdd As System.Windows.Forms.Label
-    Friend WithEvents GridDetail As System.Windows.Forms.DataGridView
-    Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents CbSettleTerm As System.Windows.Forms.ComboBox
-    Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents pnlStatus As System.Windows.Forms.Panel
-    Friend WithEvents TxtStatus As System.Windows.Forms.TextBox
-    Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents pnlModified As System.Windows.Forms.Panel
     Friend WithEvents TxtModDate As System.Windows.Forms.TextBox
     Friend WithEvents Label27 As System.Windows.Forms.Label
@@ -52,11 +25,8 @@ Partial Class frmEntry
     Friend WithEvents Label28 As System.Windows.Forms.Label
     Friend WithEvents TxtCreatedUser As System.Windows.Forms.TextBox
     Friend WithEvents TxtCreatedDate As System.Windows.Forms.TextBox
-    Friend WithEvents TxtContact As System.Windows.Forms.TextBox
-    Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents TxtSumQty As System.Windows.Forms.TextBox
-    Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents Label32 As System.Windows.Forms.Label
-    Friend WithEvents CbFacility As System.Windows.Forms.ComboBox
-
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents lblCurrentTime As System.Windows.Forms.Label
+    Friend WithEvents lblUsername As System.Windows.Forms.Label
 End Class
