@@ -200,8 +200,8 @@ Public Class frmAddEditDetail
         TotWeight = 0 : TotQty = 0
         Dim TotAmount As Decimal
         TotAmount = 0
-        Dim Bal1, Bal2, BCLPercentTemp As Double
-        Bal1 = 0 : Bal2 = 0
+        Dim Balance, BalancePercent, BCLPercentTemp As Double
+        Balance = 0 : BalancePercent = 0
         BCLPercentTemp = BCLPercent
 
         TotQty = TotQty + Convert.ToDouble(txtQty.Text)
@@ -218,16 +218,16 @@ Public Class frmAddEditDetail
         ' New and copied orders use the stored remaining balance. Other states rebuild the balance
         ' from the full limit, minus the other lines, minus this line.
         If stateList = "new" Or stateList = "copy" Then
-            Bal1 = CustomerBalanceCL - Convert.ToDouble(TotAmount)
+            Balance = CustomerBalanceCL - Convert.ToDouble(TotAmount)
         Else
-            Bal1 = CustomerCL - Convert.ToDouble(SumAmount) - Convert.ToDouble(TotAmount)
+            Balance = CustomerCL - Convert.ToDouble(SumAmount) - Convert.ToDouble(TotAmount)
         End If
 
-        Bal2 = (Bal1 / CustomerCL) * 100
-        BCLPercent = Bal2
-        If Bal2 > 0 And Bal2 <= 20 Then
+        BalancePercent = (Balance / CustomerCL) * 100
+        BCLPercent = BalancePercent
+        If BalancePercent > 0 And BalancePercent <= 20 Then
             Return True
-        ElseIf Bal2 <= 0 Then
+        ElseIf BalancePercent <= 0 Then
             ShowMessageBox("NOBALANCE", "", "")
             BCLPercent = BCLPercentTemp
             Return False
@@ -849,9 +849,9 @@ Public Class frmAddEditDetail
 
     Private Sub txtWeight_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtWeight.Enter
         If txtWeight.Text.Trim <> "" Then
-            Dim ws As Double
-            ws = CDbl(txtWeight.Text)
-            txtWeight.Text = ws.ToString("####0")
+            Dim weight As Double
+            weight = CDbl(txtWeight.Text)
+            txtWeight.Text = weight.ToString("####0")
         End If
     End Sub
 

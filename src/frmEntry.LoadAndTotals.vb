@@ -8,49 +8,49 @@ Partial Public Class frmEntry
     ''' failure, which is reported and focused, so only one message appears per call.
     ''' </summary>
     Private Function CheckValidation() As Boolean
-        Dim isEmpty As Boolean = False
+        Dim isValid As Boolean = False
         If RbKanban.Checked = False And RbNonKanban.Checked = False Then
             Call ShowMessageBox("MANDATORY", "Kanban Type", "")
             RbKanban.Select()
-            isEmpty = False
+            isValid = False
         ElseIf Not validateMandatory(TxtSODate, "SO Date") Then
             TxtSODate.Select()
-            isEmpty = False
+            isValid = False
         ElseIf IsNothing(CbHandlingClass.SelectedValue) Then
             Call validateMandatory(CbHandlingClass, "Handling Class")
             CbHandlingClass.Select()
-            isEmpty = False
+            isValid = False
         ElseIf IsNothing(CbPIC.SelectedValue) Then
             Call validateMandatory(CbPIC, "PIC")
             CbPIC.Select()
-            isEmpty = False
+            isValid = False
         ElseIf IsNothing(CbCustomer.SelectedValue) Then
             Call validateMandatory(CbCustomer, "Customer")
             CbCustomer.Select()
-            isEmpty = False
+            isValid = False
         ElseIf IsNothing(CbSettleTerm.SelectedValue) Then
             Call validateMandatory(CbSettleTerm, "SettleTerm")
             CbSettleTerm.Select()
-            isEmpty = False
+            isValid = False
         ElseIf IsNothing(CbCurrency.SelectedValue) Then
             Call validateMandatory(CbCurrency, "Currency")
             CbCurrency.Select()
-            isEmpty = False
+            isValid = False
         ElseIf String.IsNullOrEmpty(TxtPONo.Text) And RbStock.Checked = False Then
             Call validateMandatory(TxtPONo, "Customer PO No")
             TxtPONo.Select()
-            isEmpty = False
+            isValid = False
         ElseIf Not validateDateFormat(TxtSODate, "SO Date") Then
             TxtSODate.Select()
-            isEmpty = False
+            isValid = False
         ElseIf BCLPercent <= 0 Then
             Call ShowMessageBox("NOBALANCE", "", "")
-            isEmpty = False
+            isValid = False
         Else
-            isEmpty = True
+            isValid = True
         End If
 
-        Return isEmpty
+        Return isValid
     End Function
 
     ''' <summary>
@@ -274,18 +274,18 @@ Partial Public Class frmEntry
 
                     GridDetail.Rows(iDetail).Cells("colSONo").Value = dtCurrSODetail.Rows(iDetail).Item("SONo").ToString.Trim
                     GridDetail.Rows(iDetail).Cells("colSeqNo").Value = dtCurrSODetail.Rows(iDetail).Item("SOSeqNo").ToString.Trim
-                    Dim sSONo = CStr(GridDetail.Rows(iDetail).Cells("colSeqNo").Value)
+                    Dim sSeqNo = CStr(GridDetail.Rows(iDetail).Cells("colSeqNo").Value)
                     ' Kanban orders are checked only for delivery; other orders only for loading
                     ' request and production.
                     If RbKanban.Checked = True Then
-                        If CheckStatusDelivery(SONumber, sSONo) = True Then
+                        If CheckStatusDelivery(SONumber, sSeqNo) = True Then
                             AlreadyDelivery = True
                         End If
                     Else
-                        If CheckStatusLR(SONumber, sSONo) = True Then
+                        If CheckStatusLR(SONumber, sSeqNo) = True Then
                             AlreadyLR = True
                         End If
-                        If CheckStatusWOS(SONumber, sSONo) = True Then
+                        If CheckStatusWOS(SONumber, sSeqNo) = True Then
                             AlreadyWOS = True
                         End If
                     End If
@@ -369,8 +369,8 @@ Partial Public Class frmEntry
 
                     GridDetail.Rows(iDetail).Cells("colEntUser").Value = dtCurrSODetail.Rows(iDetail).Item("EntUserId").ToString.Trim                     'entry user
 
-                    Dim dEnt1 = Convert.ToDateTime(dtCurrSODetail.Rows(iDetail).Item("EntTimestamp").ToString.Trim)
-                    GridDetail.Rows(iDetail).Cells("colEntDate").Value = dEnt1.ToString("dd/MM/yyyy HH:mm:ss")                                          'entry timestamp
+                    Dim dTimeEnt = Convert.ToDateTime(dtCurrSODetail.Rows(iDetail).Item("EntTimestamp").ToString.Trim)
+                    GridDetail.Rows(iDetail).Cells("colEntDate").Value = dTimeEnt.ToString("dd/MM/yyyy HH:mm:ss")                                          'entry timestamp
 
                     If Not String.IsNullOrEmpty(dtCurrSODetail.Rows(iDetail).Item("ModTimestamp").ToString.Trim) Then                                   'modified user
                         GridDetail.Rows(iDetail).Cells("colModUser").Value = dtCurrSODetail.Rows(iDetail).Item("ModUserId").ToString.Trim
@@ -504,7 +504,7 @@ Partial Public Class frmEntry
     ''' <summary>
     ''' Recomputes the customer's remaining credit and sets CustomerBalanceCL, BCLPercent and the
     ''' credit text boxes. Returns False when the customer has no positive credit limit or no
-    ''' balance left; both cases also disable GbDetail.
+    ''' balance left; both cases also disable gbDetail.
     ''' </summary>
     Public Function CheckCustomerCreditBalance(ByVal custCode As String) As Boolean
         Dim bBalancePercent As Double = 100
@@ -546,7 +546,7 @@ Partial Public Class frmEntry
             Else
                 Call ShowMessageBox("NOCREDITLIMIT", "", "")
                 TxtCreditLimit.Text = "0"
-                GbDetail.Enabled = False
+                gbDetail.Enabled = False
                 Return False
             End If
         End If
@@ -608,7 +608,7 @@ Partial Public Class frmEntry
             Return True
         ElseIf bBalancePercent <= 0 Then
             Call ShowMessageBox("NOBALANCE", "", "")
-            GbDetail.Enabled = False
+            gbDetail.Enabled = False
             ' BCLPercent is recomputed from the displayed figures with the thousand separators
             ' removed. It is rounded to three decimals with banker's rounding, so -12.3456 becomes
             ' -12.346.

@@ -524,7 +524,7 @@ Public Class frmSearch
     Private Sub RbNonKanban_CheckedChanged(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub dtInvTo_CloseUp(sender As Object, e As EventArgs) Handles dtpSODateFrom.CloseUp
+    Private Sub dtpSODateFrom_CloseUp(sender As Object, e As EventArgs) Handles dtpSODateFrom.CloseUp
         ' The quoted slashes keep "/" in the text whatever the culture's date separator, so it
         ' fits the ##/##/#### mask.
         TxtSODateFrom.Text = dtpSODateFrom.Value.ToString("dd'/'MM'/'yyyy")
@@ -544,7 +544,7 @@ Public Class frmSearch
         End If
     End Sub
 
-    Private Sub DateTimePicker1_CloseUp(sender As Object, e As EventArgs) Handles dtpSODateTo.CloseUp
+    Private Sub dtpSODateTo_CloseUp(sender As Object, e As EventArgs) Handles dtpSODateTo.CloseUp
         TxtSODateTo.Text = dtpSODateTo.Value.ToString("dd'/'MM'/'yyyy")
         If validateDateFormat(TxtSODateTo, "SO Date To") Then
             CbSOStatus.Select()
@@ -552,7 +552,7 @@ Public Class frmSearch
             TxtSODateTo.Select()
         End If
     End Sub
-    Private Sub DateTimePicker3_CloseUp(sender As Object, e As EventArgs) Handles dtpDlvDateFrom.CloseUp
+    Private Sub dtpDlvDateFrom_CloseUp(sender As Object, e As EventArgs) Handles dtpDlvDateFrom.CloseUp
         TxtDelvDateFrom.Text = dtpDlvDateFrom.Value.ToString("dd'/'MM'/'yyyy")
         If validateDateFormat(TxtDelvDateFrom, "Delivery Date From") Then
             TxtDelvDateTo.Select()
@@ -567,7 +567,7 @@ Public Class frmSearch
         End If
     End Sub
 
-    Private Sub DateTimePicker2_CloseUp(sender As Object, e As EventArgs) Handles dtpDlvDateTo.CloseUp
+    Private Sub dtpDlvDateTo_CloseUp(sender As Object, e As EventArgs) Handles dtpDlvDateTo.CloseUp
         TxtDelvDateTo.Text = dtpDlvDateTo.Value.ToString("dd'/'MM'/'yyyy")
         If validateDateFormat(TxtDelvDateTo, "Delivery Date To") Then
             TxtDelvDateTo.Select()

@@ -25,11 +25,11 @@ Partial Class frmUploadParam
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmUploadParam))
         Me.lblUpload = New System.Windows.Forms.Label()
-        Me.txtOption2 = New System.Windows.Forms.RadioButton()
+        Me.rbOption2 = New System.Windows.Forms.RadioButton()
         Me.rbOption1 = New System.Windows.Forms.RadioButton()
         Me.btnFileName = New System.Windows.Forms.Button()
         Me.txtFileName = New System.Windows.Forms.TextBox()
-        Me.FileName = New System.Windows.Forms.Label()
+        Me.lblFileName = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.cmbHandlingClass = New System.Windows.Forms.ComboBox()
         Me.lblHandlingClass = New System.Windows.Forms.Label()
@@ -59,16 +59,16 @@ Partial Class frmUploadParam
         Me.lblUpload.TabIndex = 8
         Me.lblUpload.Text = "Upload"
         '
-        'txtOption2
+        'rbOption2
         '
-        Me.txtOption2.AutoSize = True
-        Me.txtOption2.Location = New System.Drawing.Point(20, 49)
-        Me.txtOption2.Name = "txtOption2"
-        Me.txtOption2.Size = New System.Drawing.Size(111, 17)
-        Me.txtOption2.TabIndex = 3
-        Me.txtOption2.TabStop = True
-        Me.txtOption2.Text = "Option 2 (TELRITIX)"
-        Me.txtOption2.UseVisualStyleBackColor = True
+        Me.rbOption2.AutoSize = True
+        Me.rbOption2.Location = New System.Drawing.Point(20, 49)
+        Me.rbOption2.Name = "rbOption2"
+        Me.rbOption2.Size = New System.Drawing.Size(111, 17)
+        Me.rbOption2.TabIndex = 3
+        Me.rbOption2.TabStop = True
+        Me.rbOption2.Text = "Option 2 (TELRITIX)"
+        Me.rbOption2.UseVisualStyleBackColor = True
         '
         'rbOption1
         '
@@ -100,18 +100,18 @@ Partial Class frmUploadParam
         Me.txtFileName.Size = New System.Drawing.Size(326, 20)
         Me.txtFileName.TabIndex = 6
         '
-        'FileName
+        'lblFileName
         '
-        Me.FileName.AutoSize = True
-        Me.FileName.Location = New System.Drawing.Point(11, 14)
-        Me.FileName.Name = "FileName"
-        Me.FileName.Size = New System.Drawing.Size(54, 13)
-        Me.FileName.TabIndex = 5
-        Me.FileName.Text = "File Name"
+        Me.lblFileName.AutoSize = True
+        Me.lblFileName.Location = New System.Drawing.Point(11, 14)
+        Me.lblFileName.Name = "lblFileName"
+        Me.lblFileName.Size = New System.Drawing.Size(54, 13)
+        Me.lblFileName.TabIndex = 5
+        Me.lblFileName.Text = "File Name"
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.txtOption2)
+        Me.GroupBox1.Controls.Add(Me.rbOption2)
         Me.GroupBox1.Controls.Add(Me.rbOption1)
         Me.GroupBox1.Location = New System.Drawing.Point(14, 49)
         Me.GroupBox1.Name = "GroupBox1"
@@ -147,7 +147,7 @@ Partial Class frmUploadParam
         Me.pnlUpload.Controls.Add(Me.lblUpload)
         Me.pnlUpload.Controls.Add(Me.btnUpload)
         Me.pnlUpload.Controls.Add(Me.txtFileName)
-        Me.pnlUpload.Controls.Add(Me.FileName)
+        Me.pnlUpload.Controls.Add(Me.lblFileName)
         Me.pnlUpload.Controls.Add(Me.GroupBox1)
         Me.pnlUpload.Controls.Add(Me.cmbHandlingClass)
         Me.pnlUpload.Controls.Add(Me.lblHandlingClass)
@@ -267,12 +267,12 @@ Partial Class frmUploadParam
 
     End Sub
     Friend WithEvents lblUpload As Label
-    Friend WithEvents txtOption2 As RadioButton
+    Friend WithEvents rbOption2 As RadioButton
     Friend WithEvents rbOption1 As RadioButton
     Friend WithEvents btnFileName As Button
     Friend WithEvents btnUpload As Button
     Friend WithEvents txtFileName As TextBox
-    Friend WithEvents FileName As Label
+    Friend WithEvents lblFileName As Label
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents cmbHandlingClass As ComboBox
     Friend WithEvents lblHandlingClass As Label

@@ -97,32 +97,32 @@ Public Class frmUploadParam
     End Sub
 
     Private Function CheckOffice64Bit() As String
-        Dim OfficeVersion As String = CStr(Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\excel.exe", "Path", "Key does not exist")) & "EXCEL.EXE"
-        If OfficeVersion = "EXCEL.EXE" Then
+        Dim ExcelExePath As String = CStr(Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\excel.exe", "Path", "Key does not exist")) & "EXCEL.EXE"
+        If ExcelExePath = "EXCEL.EXE" Then
             MessageBox.Show("No Excel installed")
             Return ""
         End If
-        Using stream As New System.IO.BinaryReader(System.IO.File.Open(OfficeVersion, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+        Using stream As New System.IO.BinaryReader(System.IO.File.Open(ExcelExePath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
             'Excel 2003 - 806900100134
             'Excel 2007 - 806900761
             Dim offset As Integer = 0
-            Dim binFile As Integer = stream.BaseStream.Length
-            While offset < binFile - 5
+            Dim fileLength As Integer = stream.BaseStream.Length
+            While offset < fileLength - 5
                 Dim a As Byte = stream.ReadByte
                 Dim b As Byte = stream.ReadByte
                 Dim c As Byte = stream.ReadByte
                 Dim d As Byte = stream.ReadByte
                 Dim e As Byte = stream.ReadByte
                 Dim f As Byte = stream.ReadByte
-                Dim FINAL As String = a & b & c & d & e & f
-                Select Case FINAL
+                Dim signature As String = a & b & c & d & e & f
+                Select Case signature
                     Case "806900761"
                         'Excel 2007
-                        offset = binFile
+                        offset = fileLength
                         Return "32"
                     Case "806900100134"
                         'Excel 2003
-                        offset = binFile
+                        offset = fileLength
                         Return "64"
                 End Select
                 offset += 1
@@ -585,17 +585,17 @@ Public Class frmUploadParam
                     If dictCustAmt.ContainsKey(valCust) Then balanceCL -= dictCustAmt(valCust)
                     If chkCL = False Then
                         If creditLimit <= 0 Then
-                            Dim dgvroWC As Integer = 0
+                            Dim errorRow As Integer = 0
                             frmUploadError.dgvError.Rows.Add()
-                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Customer code: " & valCust & " does not have Credit Limit."
+                            frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                            frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Customer code: " & valCust & " does not have Credit Limit."
                             Exit Sub
                         End If
                         If balancePercent <= 0 Then
-                            Dim dgvroWC As Integer = 0
+                            Dim errorRow As Integer = 0
                             frmUploadError.dgvError.Rows.Add()
-                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Customer code: " & valCust & " does not any Balanced."
+                            frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                            frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Customer code: " & valCust & " does not any Balanced."
                             Exit Sub
                         End If
                     End If
@@ -606,10 +606,10 @@ Public Class frmUploadParam
 
                     ''SODate
                     If .Rows(rowloop).Item(3).ToString.Trim.Length = 0 Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] SO Date should be filled "
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] SO Date should be filled "
                         Exit Sub
                     Else
                         If .Rows(rowloop).Item(3).ToString.IndexOf("/") > 0 Then
@@ -633,10 +633,10 @@ Public Class frmUploadParam
                     strCommFlag = .Rows(rowloop).Item(1).ToString
 
                     If strCommFlag.Trim = "" Or Not strCommFlag.Trim = "Y" And Not strCommFlag.Trim = "N" Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Commercial Flag : " & .Rows(rowloop).Item(1).ToString & " Should be have Y/N value at Template Excel"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Commercial Flag : " & .Rows(rowloop).Item(1).ToString & " Should be have Y/N value at Template Excel"
                         Exit Sub
                     Else
                         If strCommFlag.Trim = "Y" Then
@@ -650,10 +650,10 @@ Public Class frmUploadParam
                     Dim strKBNFLAG As String = .Rows(rowloop).Item(2).ToString
 
                     If strKBNFLAG.Trim = "" Or Not strKBNFLAG.Trim = "Y" And Not strKBNFLAG.Trim = "N" Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Kanban Flag : " & .Rows(rowloop).Item(2).ToString & " Should be have Y/N value at Template Excel"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Kanban Flag : " & .Rows(rowloop).Item(2).ToString & " Should be have Y/N value at Template Excel"
                         Exit Sub
                     Else
                         If strKBNFLAG.Trim = "Y" Then
@@ -666,59 +666,59 @@ Public Class frmUploadParam
                     Dim strHC As String = .Rows(rowloop).Item(4).ToString
                     Dim chkHC As Boolean = Ifc.UploadCheckHandlingClass(strHC)
                     If Not chkHC Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Handling Class : " & .Rows(rowloop).Item(4).ToString & " Not Exist at Master Table"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Handling Class : " & .Rows(rowloop).Item(4).ToString & " Not Exist at Master Table"
                         Exit Sub
                     End If
 
                     ''Checking CustomerCode Exist or Not Exist
                     Dim chkCust As Boolean = Ifc.UploadCheckCustomer(valCust)
                     If Not chkCust Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Customer Code : " & .Rows(rowloop).Item(5).ToString & " Not Exist at Master Table"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Customer Code : " & .Rows(rowloop).Item(5).ToString & " Not Exist at Master Table"
                         Exit Sub
                     End If
 
                     Dim picCode As String = .Rows(rowloop).Item(6).ToString
                     Dim chkPIC As Boolean = Ifc.UploadCheckPIC(picCode)
                     If Not chkPIC Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] PIC : " & .Rows(rowloop).Item(6).ToString & " Not Exist at Master Table"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] PIC : " & .Rows(rowloop).Item(6).ToString & " Not Exist at Master Table"
                         Exit Sub
                     End If
 
                     Dim stlTerm As String = .Rows(rowloop).Item(9).ToString
                     Dim chkSettle As Boolean = Ifc.UploadCheckSettleTerm(stlTerm)
                     If Not chkSettle Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Settle Term : " & .Rows(rowloop).Item(9).ToString & " Not Exist at Master Table"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Settle Term : " & .Rows(rowloop).Item(9).ToString & " Not Exist at Master Table"
                         Exit Sub
                     End If
 
                     currCode = .Rows(rowloop).Item(10).ToString
                     Dim chkCurrency As Boolean = Ifc.UploadCheckCurrency(currCode)
                     If Not chkCurrency Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Currency Code : " & .Rows(rowloop).Item(10).ToString & " Not Exist at Master Table"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Currency Code : " & .Rows(rowloop).Item(10).ToString & " Not Exist at Master Table"
                         Exit Sub
                     End If
 
                     Dim custPO As String = .Rows(rowloop).Item(11).ToString
                     If custPO.Trim = "" Then
-                        Dim dgvroWC As Integer = 0
+                        Dim errorRow As Integer = 0
                         frmUploadError.dgvError.Rows.Add()
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
-                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Customer PO No must be filled"
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = .Rows(rowloop).Item(0).ToString
+                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Customer PO No must be filled"
                         Exit Sub
                     End If
                     Dim creditLimitExc As String = creditLimit
@@ -762,10 +762,10 @@ Public Class frmUploadParam
                             transaction.Rollback()
                             sqlConn.Close()
                         Else
-                            Dim dgvroWC As Integer = 0
+                            Dim errorRow As Integer = 0
                             frmUploadError.dgvError.Rows.Add()
-                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = rowloop + 1
-                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = "[Header] Failed save data Header"
+                            frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = rowloop + 1
+                            frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = "[Header] Failed save data Header"
                             Exit Sub
                         End If
                     Else
@@ -794,11 +794,11 @@ Public Class frmUploadParam
 
                             Dim chkUOM As Boolean = Ifc.UploadCheckUOM(uomCode)
                             If Not chkUOM Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] UOM code : " & uomCode & " Not Exist at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] UOM code : " & uomCode & " Not Exist at Master Table"
                                 Exit Sub
                             End If
 
@@ -808,33 +808,33 @@ Public Class frmUploadParam
 
                             Dim strSeq As String = data(a).ItemArray(1).ToString
                             If strSeq.Trim = "" Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] SO SeqNo should be filled "
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] SO SeqNo should be filled "
                                 Exit Sub
                             End If
 
                             Dim delvPlace As String = data(a).ItemArray(2).ToString
                             Dim chkDlvFlc As Boolean = Ifc.UploadCheckCustomerPlace(delvPlace, valCust)
                             If Not chkDlvFlc Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Delivery Place : " & delvPlace & " for Customer Code : " & valCust & " Not Exist at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Delivery Place : " & delvPlace & " for Customer Code : " & valCust & " Not Exist at Master Table"
                                 Exit Sub
                             End If
 
                             Dim prodNo As String = data(a).ItemArray(3).ToString
                             Dim getProd As DataTable = Ifc.UploadGetID(prodNo)
                             If getProd.Rows.Count = 0 Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Product No : " & prodNo & " Not Exist  at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Product No : " & prodNo & " Not Exist  at Master Table"
                                 Exit Sub
                             End If
 
@@ -844,11 +844,11 @@ Public Class frmUploadParam
                                 partNo = If(Not IsDBNull(getProd.Rows(0).Item("PartNo")), getProd.Rows(0).Item("PartNo").ToString, "")
                             End If
                             If partNo <> "" And partNo <> getProd.Rows(0).Item("PartNo").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] PartNo value : " & partNo & " is not same with PartNo at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] PartNo value : " & partNo & " is not same with PartNo at Master Product : " & prodNo
                                 Exit Sub
                             End If
 
@@ -858,21 +858,21 @@ Public Class frmUploadParam
                                 partName = If(Not IsDBNull(getProd.Rows(0).Item("PartName")), getProd.Rows(0).Item("PartName").ToString, "")
                             End If
                             If partName <> "" And partName <> getProd.Rows(0).Item("PartName").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] PartName value : " & partName & " is not same with PartName at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] PartName value : " & partName & " is not same with PartName at Master Product : " & prodNo
                                 Exit Sub
                             End If
 
                             Dim numDate As String = ""
                             If data(a).ItemArray(24).ToString.Trim.Length = 0 Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Delivery Date is not valid."
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Delivery Date is not valid."
                                 Exit Sub
                             Else
                                 If data(a).ItemArray(24).ToString.IndexOf("/") > 0 Then
@@ -890,37 +890,37 @@ Public Class frmUploadParam
                                 End If
                             End If
 
-                            Dim locCess As String = data(a).ItemArray(6).ToString
-                            Dim chkLoc As Boolean = Ifc.UploadCheckLocation(locCess)
+                            Dim locCode As String = data(a).ItemArray(6).ToString
+                            Dim chkLoc As Boolean = Ifc.UploadCheckLocation(locCode)
                             If Not chkLoc Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Location code : " & locCess & " Not Exist  at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Location code : " & locCode & " Not Exist  at Master Table"
                                 Exit Sub
                             End If
-                            Dim plantCess As String = data(a).ItemArray(7).ToString
-                            Dim chkPlant As Boolean = Ifc.UploadCheckPlant(plantCess, locCess)
+                            Dim plantCode As String = data(a).ItemArray(7).ToString
+                            Dim chkPlant As Boolean = Ifc.UploadCheckPlant(plantCode, locCode)
                             If Not chkPlant Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Plant code : " & plantCess & " for Location code : " & locCess & " Not Exist at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Plant code : " & plantCode & " for Location code : " & locCode & " Not Exist at Master Table"
                                 Exit Sub
                             End If
 
-                            Dim modelCess As String = data(a).ItemArray(8).ToString.Trim
-                            If modelCess = "" Then
-                                modelCess = If(Not IsDBNull(getProd.Rows(0).Item("Model")), getProd.Rows(0).Item("Model").ToString, "")
+                            Dim model As String = data(a).ItemArray(8).ToString.Trim
+                            If model = "" Then
+                                model = If(Not IsDBNull(getProd.Rows(0).Item("Model")), getProd.Rows(0).Item("Model").ToString, "")
                             End If
-                            If modelCess <> "" And modelCess <> getProd.Rows(0).Item("Model").ToString Then
-                                Dim dgvroWC As Integer = 0
+                            If model <> "" And model <> getProd.Rows(0).Item("Model").ToString Then
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Model value : " & modelCess & " is not same with Model at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Model value : " & model & " is not same with Model at Master Product : " & prodNo
                                 Exit Sub
                             End If
                             Dim makerCode As String = data(a).ItemArray(9).ToString.Trim
@@ -929,11 +929,11 @@ Public Class frmUploadParam
                             End If
                             Dim chkMaker As Boolean = Ifc.UploadCheckMaker(makerCode)
                             If Not chkMaker Or makerCode <> getProd.Rows(0).Item("MakerCode").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Maker code : " & makerCode & " is not same with MakerCode at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Maker code : " & makerCode & " is not same with MakerCode at Master Product : " & prodNo
                                 Exit Sub
                             End If
 
@@ -943,11 +943,11 @@ Public Class frmUploadParam
                             End If
                             Dim chkMill As Boolean = Ifc.UploadCheckMill(millCode, makerCode)
                             If Not chkMill Or millCode <> getProd.Rows(0).Item("MillCode").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Mill code : " & millCode & " is not same with MillCode at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Mill code : " & millCode & " is not same with MillCode at Master Product : " & prodNo
                                 Exit Sub
                             End If
                             Dim commCode As String = data(a).ItemArray(11).ToString.Trim
@@ -956,11 +956,11 @@ Public Class frmUploadParam
                             End If
                             Dim chkCommCode As Boolean = Ifc.UploadCheckCommodity(commCode)
                             If Not chkCommCode Or commCode <> getProd.Rows(0).Item("CommodityCode").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Commodity code : " & commCode & " is not same with Commodity at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Commodity code : " & commCode & " is not same with Commodity at Master Product : " & prodNo
                                 Exit Sub
                             End If
                             Dim specCode As String = data(a).ItemArray(12).ToString.Trim
@@ -969,19 +969,19 @@ Public Class frmUploadParam
                             End If
                             Dim chkSpec As Boolean = Ifc.UploadCheckSpecification(specCode, commCode)
                             If Not chkSpec Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Spec code : " & specCode & " for Commodity code : " & commCode & " Not Exist at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Spec code : " & specCode & " for Commodity code : " & commCode & " Not Exist at Master Table"
                                 Exit Sub
                             End If
                             If specCode <> getProd.Rows(0).Item("SpecificationCode").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Spec code : " & specCode & " is not same with SpecCode at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Spec code : " & specCode & " is not same with SpecCode at Master Product : " & prodNo
                                 Exit Sub
                             End If
                             Dim coatCode As String = data(a).ItemArray(13).ToString.Trim
@@ -990,11 +990,11 @@ Public Class frmUploadParam
                             End If
                             Dim chkCoat As Boolean = Ifc.UploadCheckCoating(coatCode, specCode)
                             If coatCode <> "" And Not chkCoat Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Coating code : " & coatCode & " for Specification code : " & specCode & " Not Exist at Master Table"
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Coating code : " & coatCode & " for Specification code : " & specCode & " Not Exist at Master Table"
                                 Exit Sub
                             End If
 
@@ -1003,124 +1003,124 @@ Public Class frmUploadParam
                                 oilCode = getProd.Rows(0).Item("Oiling").ToString
                             End If
                             If oilCode <> getProd.Rows(0).Item("Oiling").ToString Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Oiling value : " & oilCode & " is not same with Oiling at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Oiling value : " & oilCode & " is not same with Oiling at Master Product : " & prodNo
                                 Exit Sub
                             End If
-                            Dim thickCess As Decimal = 0
+                            Dim thick As Decimal = 0
                             Dim thickStr As String = data(a).ItemArray(15).ToString.Trim
                             If thickStr = "" Then
                                 thickStr = getProd.Rows(0).Item("Thick").ToString
                             End If
-                            thickCess = CDec(thickStr)
-                            If thickCess <> CDec(getProd.Rows(0).Item("Thick").ToString) Then
-                                Dim dgvroWC As Integer = 0
+                            thick = CDec(thickStr)
+                            If thick <> CDec(getProd.Rows(0).Item("Thick").ToString) Then
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Thick value : " & thickStr & " is not same with Thick at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Thick value : " & thickStr & " is not same with Thick at Master Product : " & prodNo
                                 Exit Sub
                             End If
-                            Dim widthCess As Decimal = 0
+                            Dim width As Decimal = 0
                             Dim widthStr As String = data(a).ItemArray(16).ToString.Trim
                             If widthStr = "" Then
                                 widthStr = getProd.Rows(0).Item("Width").ToString
                             End If
-                            widthCess = CDec(widthStr)
-                            If widthCess <> CDec(getProd.Rows(0).Item("Width").ToString) Then
-                                Dim dgvroWC As Integer = 0
+                            width = CDec(widthStr)
+                            If width <> CDec(getProd.Rows(0).Item("Width").ToString) Then
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Width value : " & widthStr & " is not same with Width at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Width value : " & widthStr & " is not same with Width at Master Product : " & prodNo
                                 Exit Sub
                             End If
-                            Dim length1Cess As Decimal = 0
+                            Dim length1 As Decimal = 0
                             Dim length1Str As String = data(a).ItemArray(17).ToString.Trim
                             If length1Str = "" Then
                                 length1Str = getProd.Rows(0).Item("Length1").ToString
                             End If
-                            length1Cess = CDec(length1Str)
-                            If length1Cess <> CDec(getProd.Rows(0).Item("Length1").ToString) Then
-                                Dim dgvroWC As Integer = 0
+                            length1 = CDec(length1Str)
+                            If length1 <> CDec(getProd.Rows(0).Item("Length1").ToString) Then
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Length1 value : " & length1Str & " is not same with Length1 at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Length1 value : " & length1Str & " is not same with Length1 at Master Product : " & prodNo
                                 Exit Sub
                             End If
-                            If length1Cess > 0 Then
+                            If length1 > 0 Then
                                 If weightDtl = "" Then
                                     If WeightSheet = "" Then
-                                        Dim dgvroWC As Integer = 0
+                                        Dim errorRow As Integer = 0
                                         frmUploadError.dgvError.Rows.Clear()
                                         frmUploadError.dgvError.Rows.Add()
-                                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                        frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Weight/Sheet value cannot found at Master Product: " + data(a).ItemArray(3)
+                                        frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                        frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Weight/Sheet value cannot found at Master Product: " + data(a).ItemArray(3)
                                         Exit Sub
                                     Else
                                         If qtyDtl = "" Then
-                                            Dim dgvroWC As Integer = 0
+                                            Dim errorRow As Integer = 0
                                             frmUploadError.dgvError.Rows.Clear()
                                             frmUploadError.dgvError.Rows.Add()
-                                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                            frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] For empty Weight, Qty Product should be filled"
+                                            frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                            frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] For empty Weight, Qty Product should be filled"
                                             Exit Sub
                                         Else
-                                            Dim numQty As Decimal = WeightSheet.Replace(",", "")
-                                            Dim numWei As Decimal = 0
-                                            numWei = CDec(qtyDtl) * numQty
-                                            weightDtl = numWei.ToString("N0")
+                                            Dim numWeightSheet As Decimal = WeightSheet.Replace(",", "")
+                                            Dim numWeight As Decimal = 0
+                                            numWeight = CDec(qtyDtl) * numWeightSheet
+                                            weightDtl = numWeight.ToString("N0")
                                         End If
                                     End If
                                 End If
                             End If
 
-                            Dim length2Cess As Decimal = 0
-                            Dim length2Come As Decimal = 0
+                            Dim length2 As Decimal = 0
+                            Dim length2Master As Decimal = 0
                             Dim length2Str As String = data(a).ItemArray(18).ToString.Trim
                             If length2Str = "" Then
                                 length2Str = If(Not IsDBNull(getProd.Rows(0).Item("Length2")), getProd.Rows(0).Item("Length2").ToString, "")
                             End If
                             If Not IsDBNull(getProd.Rows(0).Item("Length2")) Then
-                                length2Come = getProd.Rows(0).Item("Length2").ToString
+                                length2Master = getProd.Rows(0).Item("Length2").ToString
                             End If
                             If length2Str <> "" Then
-                                length2Cess = CDec(length2Str)
+                                length2 = CDec(length2Str)
                             End If
-                            If length2Cess <> length2Come Then
-                                Dim dgvroWC As Integer = 0
+                            If length2 <> length2Master Then
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Length2 value : " & length2Str & " is not same with Length2 at Master Product : " & prodNo
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Length2 value : " & length2Str & " is not same with Length2 at Master Product : " & prodNo
                                 Exit Sub
                             End If
 
                             Dim unitPrice As String = data(a).ItemArray(22).ToString
                             If unitPrice.Trim = "" And strCommFlag = "C" Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Price should be filled for commercial product."
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Price should be filled for commercial product."
                                 Exit Sub
                             End If
                             If amtDtl.Trim = "" And strCommFlag = "C" Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Amount should be filled for commercial product."
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Amount should be filled for commercial product."
                                 Exit Sub
                             End If
 
-                            strInsertSlsOrderDetail = Ifc.SaveSODetail(SONumber, strSeq, prodNo, numDate, data(a).ItemArray(25).ToString, delvPlace, locCess, plantCess,
-                                                                           partNo, partName, modelCess, makerCode, millCode, commCode, specCode, coatCode, oilCode,
-                                                                           thickCess, widthCess, length1Cess, length2Str, qtyDtl, weightDtl, WeightSheet, QtyPack,
+                            strInsertSlsOrderDetail = Ifc.SaveSODetail(SONumber, strSeq, prodNo, numDate, data(a).ItemArray(25).ToString, delvPlace, locCode, plantCode,
+                                                                           partNo, partName, model, makerCode, millCode, commCode, specCode, coatCode, oilCode,
+                                                                           thick, width, length1, length2Str, qtyDtl, weightDtl, WeightSheet, QtyPack,
                                                                            uomCode, currCode, unitPrice, amtDtl, data(a).ItemArray(26).ToString, "Y", "", "O", "", "",
                                                                            strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.Replace("_32", ""))
                             listSOInsert.Add(strInsertSlsOrderDetail)
@@ -1138,11 +1138,11 @@ Public Class frmUploadParam
                                 balanceCL -= CDec(amtDtl)
                             End If
                             If balanceCL < 0 Then
-                                Dim dgvroWC As Integer = 0
+                                Dim errorRow As Integer = 0
                                 frmUploadError.dgvError.Rows.Clear()
                                 frmUploadError.dgvError.Rows.Add()
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
-                                frmUploadError.dgvError.Rows(dgvroWC).Cells("colErrorMsg").Value = " [Upload data failed] Balance Creadit Limit Customer already Exceed."
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colRowNo").Value = dtSOH.Rows(rowloop).Item(0).ToString
+                                frmUploadError.dgvError.Rows(errorRow).Cells("colErrorMsg").Value = " [Upload data failed] Balance Creadit Limit Customer already Exceed."
                                 Exit Sub
                             End If
                             frmUploadError.dgvError.Rows.Add()

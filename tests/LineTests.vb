@@ -156,9 +156,9 @@ Public Class LineTests
                                Dim entry = NewOrder(search)
                                low = entry.CheckCustomerCreditBalance("C001")
                                lowPercent = entry.TxtBalancePercent.Text
-                               detailAfterLow = entry.GbDetail.Enabled
+                               detailAfterLow = entry.gbDetail.Enabled
                                noLimit = entry.CheckCustomerCreditBalance("C003")
-                               detailAfterNoLimit = entry.GbDetail.Enabled
+                               detailAfterNoLimit = entry.gbDetail.Enabled
                                noBalance = entry.CheckCustomerCreditBalance("C002")
                            End Sub)
         Assert.True(low)
