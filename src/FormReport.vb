@@ -6,8 +6,7 @@ Public Class FormReport
             'We Need A Report
             Dim _PathReport As String = Application.StartupPath & "\Reports\SL01SlsOrd-report.rpt"
             Dim rptReport As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim dsSet As New DataSet
-            dsSet = ifc.Print(mdl.SONumber, mdl.strUserLogin, "ReportSet")
+            Dim dsSet As DataSet = ifc.Print(mdl.SONumber, mdl.strUserLogin, "ReportSet")
             rptReport.Load(_PathReport)
             rptReport.SetDataSource(dsSet)
             ' Overrides the designer's embedded report with the layout file loaded above.

@@ -183,7 +183,7 @@ Public Class frmAddDetail
         ' The combo and size filters are only appended when at least one of those fields holds
         ' text. Each filter below still checks its own field, so an empty field never narrows the
         ' search.
-        If (cmbMaker.Text.Trim <> "" Or cmbMill.Text.Trim <> "" Or cmbCommodity.Text.Trim <> "" Or cmbSpec.Text.Trim <> "") And (cmbMaker.Text.Trim <> "" Or cmbMill.Text.Trim <> "" Or cmbCommodity.Text.Trim <> "" Or cmbSpec.Text.Trim <> "") Or (txtThick.Text.Trim <> "") Or (txtWidth.Text.Trim <> "") Or (txtLength1.Text.Trim <> "") Or (txtLength2.Text.Trim <> "") Then
+        If (cmbMaker.Text.Trim <> "" Or cmbMill.Text.Trim <> "" Or cmbCommodity.Text.Trim <> "" Or cmbSpec.Text.Trim <> "") Or (txtThick.Text.Trim <> "") Or (txtWidth.Text.Trim <> "") Or (txtLength1.Text.Trim <> "") Or (txtLength2.Text.Trim <> "") Then
 
             ' Maker, mill and commodity match anywhere inside the stored code, while the
             ' specification below must match exactly.
@@ -566,8 +566,7 @@ Public Class frmAddDetail
         End If
     End Sub
     Private Sub dgvDetail_SortCompare(sender As Object, e As DataGridViewSortCompareEventArgs) Handles dgvDetail.SortCompare
-        Dim column As String = e.Column.Name
-        Select Case column
+        Select Case e.Column.Name
             ' These columns hold numbers as text, so they are sorted by value: "9" comes before
             ' "10", which a text sort would reverse. If either cell is empty, SortResult stays 0
             ' and the pair counts as equal.

@@ -28,7 +28,7 @@ Public Class frmAddEditDetail
                 ' empty delivery date.
                 frmEntry.GridDetail.CurrentRow.Cells("colDlvDate").Value = IIf(mtbDeliveryDate.Text.Trim = "/  /", "", mtbDeliveryDate.Text.Trim)
                 frmEntry.GridDetail.CurrentRow.Cells("colDeliveryTime").Value = txtDeliveryTime.Text.Trim
-                frmEntry.GridDetail.CurrentRow.Cells("colDlvLocation").Value = If(cmbDestination.Text.Trim <> "", cmbDestination.Text.Trim, "")
+                frmEntry.GridDetail.CurrentRow.Cells("colDlvLocation").Value = cmbDestination.Text.Trim
                 frmEntry.GridDetail.CurrentRow.Cells("colLocation").Value = cmbLocation.Text.Trim
                 frmEntry.GridDetail.CurrentRow.Cells("colPlant").Value = cmbPlant.Text.Trim
                 frmEntry.GridDetail.CurrentRow.Cells("colPartNo").Value = txtPartNo.Text.Trim
@@ -76,7 +76,7 @@ Public Class frmAddEditDetail
                     frmEntry.GridDetail.CurrentRow.Cells("colProductNo").Value = txtProductNo.Text.Trim
                     frmEntry.GridDetail.CurrentRow.Cells("colDlvDate").Value = IIf(mtbDeliveryDate.Text.Trim = "/  /", "", mtbDeliveryDate.Text.Trim)
                     frmEntry.GridDetail.CurrentRow.Cells("colDeliveryTime").Value = txtDeliveryTime.Text.Trim
-                    frmEntry.GridDetail.CurrentRow.Cells("colDlvLocation").Value = If(cmbDestination.Text.Trim <> "", cmbDestination.Text.Trim, "")
+                    frmEntry.GridDetail.CurrentRow.Cells("colDlvLocation").Value = cmbDestination.Text.Trim
                     frmEntry.GridDetail.CurrentRow.Cells("colLocation").Value = cmbLocation.Text.Trim
                     frmEntry.GridDetail.CurrentRow.Cells("colPlant").Value = cmbPlant.Text.Trim
                     frmEntry.GridDetail.CurrentRow.Cells("colPartNo").Value = txtPartNo.Text.Trim
@@ -121,7 +121,7 @@ Public Class frmAddEditDetail
                     frmEntry.GridDetail.Rows(rowIndex).Cells("colProductNo").Value = txtProductNo.Text.Trim
                     frmEntry.GridDetail.Rows(rowIndex).Cells("colDlvDate").Value = IIf(mtbDeliveryDate.Text.Trim = "/  /", "", mtbDeliveryDate.Text.Trim)
                     frmEntry.GridDetail.Rows(rowIndex).Cells("colDeliveryTime").Value = txtDeliveryTime.Text.Trim
-                    frmEntry.GridDetail.Rows(rowIndex).Cells("colDlvLocation").Value = If(cmbDestination.Text.Trim <> "", cmbDestination.Text.Trim, "")
+                    frmEntry.GridDetail.Rows(rowIndex).Cells("colDlvLocation").Value = cmbDestination.Text.Trim
                     frmEntry.GridDetail.Rows(rowIndex).Cells("colLocation").Value = cmbLocation.Text.Trim
                     frmEntry.GridDetail.Rows(rowIndex).Cells("colPlant").Value = cmbPlant.Text.Trim
                     frmEntry.GridDetail.Rows(rowIndex).Cells("colPartNo").Value = txtPartNo.Text.Trim
@@ -277,7 +277,6 @@ Public Class frmAddEditDetail
 
     Private Sub btnInspectionDrawing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInspectionDrawing.Click
         Dim ofd As New OpenFileDialog
-        Dim filename As String
 
         ofd.Title = "Open File Dialog"
         ofd.InitialDirectory = "C:\"
@@ -288,8 +287,7 @@ Public Class frmAddEditDetail
         ' Only the full path of the chosen file is stored. FilterIndex is 1-based, so 2 opens with
         ' "All files".
         If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            filename = ofd.FileName
-            txtInspectionDrawing.Text = filename
+            txtInspectionDrawing.Text = ofd.FileName
         End If
 
     End Sub
@@ -311,9 +309,7 @@ Public Class frmAddEditDetail
         ' Only new lines get a sequence number and a minimum date of today, which is midnight of
         ' the current day. Edited lines keep their own values.
         If stateList = "new" Then
-            Dim SeqNo As String
-            SeqNo = frmEntry.GetSeqNo()
-            txtSOSeqNo.Text = SeqNo
+            txtSOSeqNo.Text = frmEntry.GetSeqNo()
 
             dtpDeliveryDate.MinDate = New Date(Date.Now.Year, Date.Now.Month, Date.Now.Day)
 
@@ -349,7 +345,6 @@ Public Class frmAddEditDetail
         dblQty = 0
         dblWeight = 0
         dblQtyPerPack = 1
-        strUOM = ""
         strUOM = cmbUom.SelectedValue
         If txtPrice.Text.Trim <> "" Then
             dblPrice = txtPrice.Text.Trim
@@ -421,10 +416,8 @@ Public Class frmAddEditDetail
         cmbUom.DisplayMember = "UomName"
         cmbUom.ValueMember = "Code"
 
-        Dim CustomerCode As Object
-        CustomerCode = frmEntry.CbCustomer.SelectedValue
         If Not IsNothing(frmEntry.CbCustomer.SelectedValue) Then
-            cmbDestination.DataSource = mst.GetMstDeliveryPlace(CustomerCode)
+            cmbDestination.DataSource = mst.GetMstDeliveryPlace(frmEntry.CbCustomer.SelectedValue)
         Else
             cmbDestination.DataSource = mst.GetMstDeliveryPlace()
         End If
@@ -713,9 +706,7 @@ Public Class frmAddEditDetail
             strDestination = cmbDestination.SelectedValue
         End If
 
-        Dim CustomerCode As Object
-        CustomerCode = frmEntry.CbCustomer.SelectedValue
-        cmbDestination.DataSource = mst.GetMstDeliveryPlace(CustomerCode)
+        cmbDestination.DataSource = mst.GetMstDeliveryPlace(frmEntry.CbCustomer.SelectedValue)
         cmbDestination.DisplayMember = "ShipToLocationName"
         cmbDestination.ValueMember = "ShipToLocationCode"
 
@@ -876,9 +867,7 @@ Public Class frmAddEditDetail
     ''' height.
     ''' </summary>
     Private Sub cmbLocation_KeyUp(sender As Object, e As KeyEventArgs) Handles cmbLocation.KeyUp
-        Dim len As Integer = 0
-        len = cmbLocation.Text.Length
-        If len <= 0 Then
+        If cmbLocation.Text.Length <= 0 Then
             cmbPlant.Text = ""
             cmbPlant.DataSource = Nothing
             cmbPlant.DropDownHeight = 106

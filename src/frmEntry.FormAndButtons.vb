@@ -29,8 +29,8 @@ Partial Public Class frmEntry
             enableDisablefrmAddEditDetail(stateEntry)
             frmAddDetail.txtHandlingClass.Text = CbHandlingClass.Text
             frmAddDetail.txtCustomer.Text = CbCustomer.Text
-            frmAddDetail.txtTax.Text = IIf(CbTax.Text <> "" And CbTax.Text <> "", CbTax.Text, "")
-            frmAddDetail.txtFacility.Text = IIf(CbFacility.Text <> "" And CbFacility.Text <> "", CbFacility.Text, "")
+            frmAddDetail.txtTax.Text = CbTax.Text
+            frmAddDetail.txtFacility.Text = CbFacility.Text
             ' frmAddDetail is used as a shared instance, so its grid still holds rows from the
             ' last time it was shown unless it is cleared here.
             frmAddDetail.dgvDetail.Rows.Clear()

@@ -452,9 +452,9 @@ Sub GetLastCreateAndModified(ByVal soNo As String)
     strSQL = "SELECT EntUserID, EntTimestamp, ModUserID, ModTimestamp FROM SLS_Order WHERE SONo = '" & Replace(soNo, "'", "''") & "'"
     resSet = DAL.GetDataTable(strSQL)
     If resSet.Rows.Count > 0 Then
-        TxtCreatedUser.Text = If(resSet.Rows(0)("EntUserID").ToString.Trim <> "", resSet.Rows(0)("EntUserID").ToString.Trim, "")
+        TxtCreatedUser.Text = resSet.Rows(0)("EntUserID").ToString.Trim
         TxtCreatedDate.Text = If(resSet.Rows(0)("EntTimestamp").ToString.Trim <> "", Convert.ToDateTime(resSet.Rows(0)("EntTimestamp").ToString.Trim).ToString("dd/MM/yyyy h:mm:ss tt"), "")
-        TxtModUser.Text = If(resSet.Rows(0)("ModUserID").ToString.Trim <> "", resSet.Rows(0)("ModUserID").ToString.Trim, "")
+        TxtModUser.Text = resSet.Rows(0)("ModUserID").ToString.Trim
         TxtModDate.Text = If(resSet.Rows(0)("ModTimestamp").ToString.Trim <> "", Convert.ToDateTime(resSet.Rows(0)("ModTimestamp").ToString.Trim).ToString("dd/MM/yyyy h:mm:ss tt"), "")
     Else
         TxtCreatedUser.Clear()

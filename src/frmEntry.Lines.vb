@@ -109,8 +109,6 @@ Partial Public Class frmEntry
 
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
 
-        Dim ind As Integer = 0
-
         For Each row As DataGridViewRow In GridDetail.SelectedRows
 
             ' A row whose header is "X" is already marked for removal and is left as it is.
@@ -184,7 +182,6 @@ Partial Public Class frmEntry
 
             End If
 
-            ind = row.Index
             UrutkanSeqNoBaru()
             HitungTotalDetail()
 

@@ -131,8 +131,8 @@ Partial Public Class frmEntry
     ''' nothing is loaded when the header is not found.
     ''' </summary>
     Public Sub GetEdit(ByVal SONumber As String)
-        Dim dtCurrSO As DataTable = New DataTable
-        Dim dtCurrSODetail As DataTable = New DataTable
+        Dim dtCurrSO As DataTable
+        Dim dtCurrSODetail As DataTable
 
         If String.IsNullOrEmpty(SONumber) Then Exit Sub
         dtCurrSO = ifc.GetCurrentSOData(SONumber)

@@ -506,8 +506,7 @@ Partial Public Class frmEntry
             Else
 
                 GetEdit(SONumber)
-                Dim DtTSO As New DataTable
-                DtTSO = ifc.GetCurrentSOData(SONumber)
+                Dim DtTSO As DataTable = ifc.GetCurrentSOData(SONumber)
                 ' Same timestamp check as in an edit: if another user changed the order since it
                 ' was loaded, the delete is refused.
                 Dim strTS As String = System.Text.Encoding.GetEncoding("iso-8859-1").GetString(DtTSO.Rows(0)("Timestamp"))
@@ -518,7 +517,7 @@ Partial Public Class frmEntry
                     If x = vbYes Then
                         ' Removing "_32" makes an assembly named e.g. "App_32" record the same
                         ' ModPrgID as "App".
-                        Dim SQLDeleteMaster As String = "UPDATE SLS_ORDER SET Status = 'N', ModUserID='" & CStr(strUserLogin).Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.ToString.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
+                        Dim SQLDeleteMaster As String = "UPDATE SLS_ORDER SET Status = 'N', ModUserID='" & strUserLogin.Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
 
                         ' strCollections is shared, so earlier statements are cleared first to
                         ' keep them out of this batch.
@@ -527,7 +526,7 @@ Partial Public Class frmEntry
 
                         ' The lines are deactivated by SONo alone, so every line of the order gets
                         ' Status 'N', whatever its own state.
-                        SQLDeleteMaster = "UPDATE SLS_ORDER_Detail SET Status = 'N', ModUserID='" & CStr(strUserLogin).Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.ToString.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
+                        SQLDeleteMaster = "UPDATE SLS_ORDER_Detail SET Status = 'N', ModUserID='" & strUserLogin.Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
                         strCollections.Add(SQLDeleteMaster)
                         DAL.executeMultiQuery(strCollections)
                         ' Only on success is the form cleared. On failure the order stays on

@@ -84,10 +84,10 @@ Public Class frmSearch
         ' The program ID is the assembly name with "_32" removed, so a name ending in _32 logs
         ' under the same ID as the plain name. FormClosing must build the ID the same way to stamp
         ' the exit time.
-        If mst.checkExistSysLogUSerDetail(strUserLogin.Trim, Assembly.GetExecutingAssembly().GetName().Name.ToString.Replace("_32", "")) = False Then
-            mst.insertLogUserDetail(strUserLogin.Trim, Assembly.GetExecutingAssembly().GetName().Name.ToString.Replace("_32", ""))
+        If mst.checkExistSysLogUSerDetail(strUserLogin.Trim, Assembly.GetExecutingAssembly().GetName().Name.Replace("_32", "")) = False Then
+            mst.insertLogUserDetail(strUserLogin.Trim, Assembly.GetExecutingAssembly().GetName().Name.Replace("_32", ""))
         Else
-            mst.updateLogUserDetail(strUserLogin.Trim, Assembly.GetExecutingAssembly().GetName().Name.ToString.Replace("_32", ""))
+            mst.updateLogUserDetail(strUserLogin.Trim, Assembly.GetExecutingAssembly().GetName().Name.Replace("_32", ""))
         End If
     End Sub
     Private Sub ComboBoxBinding()
@@ -117,8 +117,6 @@ Public Class frmSearch
     Public Function refreshData()
         Dim classType As String
         Dim deliveryType As String
-        Dim flgCreditLimit As Boolean
-        Dim newBalanceCL, newBalanceCLPercent As String
 
         Cursor = Cursors.WaitCursor
         stateEntry = "search"
@@ -216,10 +214,8 @@ Public Class frmSearch
         dtAmt.Columns.Add("BalanceCL", GetType(String))
         dtAmt.Columns.Add("BalanceCLPercent", GetType(String))
 
-        Dim newBalanceCL As String
-        Dim newBalanceCLPercent As String
         Dim calBalancePercent As Double = 100.0
-        Dim newBalanceCLx As Double = 0.0
+        Dim newBalanceCL As Double = 0.0
         Dim totalUnDelivSO As Double = 0.0
 
         ' SLS_ORDER
@@ -257,12 +253,12 @@ Public Class frmSearch
         End If
 
         totalUnDelivSO += totalAmt
-        newBalanceCLx = creditlimit - totalUnDelivSO
+        newBalanceCL = creditlimit - totalUnDelivSO
         ' CustomerBalanceCL and BCLPercent are shared values. After a search they hold the figures
         ' of the last row processed.
-        CustomerBalanceCL = newBalanceCLx
+        CustomerBalanceCL = newBalanceCL
         ' This is a Double division, so a zero limit gives infinity or NaN here, not an exception.
-        calBalancePercent = (newBalanceCLx / creditlimit) * 100.0
+        calBalancePercent = (newBalanceCL / creditlimit) * 100.0
 
         ' For a zero limit, BCLPercent and the percent shown are set to 0 and not to the division
         ' result.
@@ -274,7 +270,7 @@ Public Class frmSearch
         End If
 
         Dim dr As DataRow = dtAmt.NewRow()
-        dr("BalanceCL") = FormattingNoDecimalValue(newBalanceCLx.ToString, True, False)
+        dr("BalanceCL") = FormattingNoDecimalValue(newBalanceCL.ToString, True, False)
         ' The percent is cut, not rounded, to two decimals, so 66.6666 becomes "66.66". Math.Min
         ' keeps a short value such as "12.5" whole. When the text has no "." the N2 format is
         ' used, so 40 becomes "40.00".
@@ -499,7 +495,7 @@ Public Class frmSearch
                 ' Stamps the exit time on this user's open log rows for this program. The program
                 ' ID must match the one built in Load.
                 _strSQL = "UPDATE SYS_LogUser_Detail SET ExitTimestamp = GETDATE() " _
-                        & "WHERE UserID = '" & strUserLogin.Replace("'", "''") & "' AND ProgramID = '" & Assembly.GetExecutingAssembly().GetName().Name.ToString.Replace("_32", "") & "' " _
+                        & "WHERE UserID = '" & strUserLogin.Replace("'", "''") & "' AND ProgramID = '" & Assembly.GetExecutingAssembly().GetName().Name.Replace("_32", "") & "' " _
                         & "AND ExitTimestamp IS NULL"
                 DAL.runExecuteQuery(_strSQL)
             Catch ex As Exception

@@ -235,10 +235,9 @@ Public Class frmUploadParam
         Dim count As Double
         Dim total As Integer = dataMax.Rows.Count - 1
         For i = 0 To total
-            Dim numDate As String = dataMax.Rows(i).ItemArray(1).ToString()
-            If numDate <> "" Then
-                Dim date_tryparse As String = dataMax.Rows(i).ItemArray(1).ToString()
-                If date_tryparse = stringseqNo Then
+            Dim seqNoText As String = dataMax.Rows(i).ItemArray(1).ToString()
+            If seqNoText <> "" Then
+                If seqNoText = stringseqNo Then
                     Exit For
                 Else
                     count += 1
@@ -443,9 +442,8 @@ Public Class frmUploadParam
                     For j = 2 To xRow
                         Dim val As String = CStr(myRange.Cells(j, 1).Text)
                         If val.Trim <> "" Then
-                            Dim dr As DataRow = dt.NewRow()
                             For k = 1 To xColCount
-                                values((k) - 1) = CStr(myRange.Cells(j, k).Value)
+                                values(k - 1) = CStr(myRange.Cells(j, k).Value)
                             Next
                             dt.LoadDataRow(values, True)
                         End If
@@ -539,8 +537,6 @@ Public Class frmUploadParam
                                                .Rows(a).Item(20).ToString, .Rows(a).Item(21).ToString, .Rows(a).Item(22).ToString, .Rows(a).Item(23).ToString, .Rows(a).Item(24).ToString,
                                                .Rows(a).Item(25).ToString, .Rows(a).Item(26).ToString)
                         End If
-                    Else
-                        Dim DR22 As String = "This is not process value"
                     End If
 
                 End With
@@ -557,7 +553,7 @@ Public Class frmUploadParam
                 frmUploadError.Activate()
             End If
 
-            frmUploadError.txtFileName.Text = excelPath.ToString
+            frmUploadError.txtFileName.Text = excelPath
 
             ''Insert Data for each row
 
@@ -733,7 +729,7 @@ Public Class frmUploadParam
                     strInsertSlsOrder = Ifc.SaveSO(strCommFlag, strKBNFLAG, thnSO, blnSO, ChangeFormatDate(numSODatex), "O", strHC, picCode,
                                    .Rows(rowloop).Item(7).ToString, .Rows(rowloop).Item(8).ToString, valCust, stlTerm,
                                    currCode, custPO, dlvTolerance, creditLimitExc, balanceCL, balancePercent, 0, 0,
-                                   0, .Rows(rowloop).Item(13).ToString, excelPath.ToString, "Y", strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.Replace("_32", ""))
+                                   0, .Rows(rowloop).Item(13).ToString, excelPath, "Y", strUserLogin, SystemInformation.ComputerName, My.Application.Info.AssemblyName.Replace("_32", ""))
 
                     listSOInsert.Add(strInsertSlsOrder)
                     If SONumber = "" Or Not dictSONo.ContainsKey(lastSONo.ToUpper) Then
@@ -1185,7 +1181,7 @@ Public Class frmUploadParam
         Catch ex As Exception
             If Not proc.HasExited Then proc.Kill()
             frmUploadError.dgvError.Rows.Clear()
-            frmUploadError.txtFileName.Text = excelPath.ToString
+            frmUploadError.txtFileName.Text = excelPath
             frmUploadError.Show()
 
             SONumber = ""

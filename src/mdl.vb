@@ -871,7 +871,7 @@ Module mdl
                 Dim dtSecure As Date = Date.ParseExact(strDate, "dd/MM/yyyy", CultureInfo.InvariantCulture)
                 ' An assembly name ending in "_32" is checked under the same program ID as the
                 ' name without it.
-                Dim programID As String = Reflection.Assembly.GetExecutingAssembly.GetName.Name.ToString.Replace("_32", "")
+                Dim programID As String = Reflection.Assembly.GetExecutingAssembly.GetName.Name.Replace("_32", "")
                 ' fSecureDate returns True only when the database function answers "Y". Its result
                 ' becomes the text "True" or "False" and is compared with False, so no row or any
                 ' other answer also blocks the date. In the pattern, "/" is the culture's date
@@ -925,7 +925,7 @@ Module mdl
             If strDate.Length = 10 And stateEntry <> "search" Then
 
                 Dim dtSecure As Date = Date.ParseExact(strDate, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-                Dim programID As String = Reflection.Assembly.GetExecutingAssembly.GetName.Name.ToString.Replace("_32", "")
+                Dim programID As String = Reflection.Assembly.GetExecutingAssembly.GetName.Name.Replace("_32", "")
                 Dim strSecureResult As String = fSecureDate(programID, Format(dtSecure, "yyyy/MM/dd")).ToString
                 If strSecureResult = False Then
                     ShowMessageBox("SECUREDATE", "", "")
