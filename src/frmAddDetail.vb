@@ -535,25 +535,25 @@ Public Class frmAddDetail
         ' Backspace (8), digits 48 to 57 and the period 46 pass; every other key, including '/' at
         ' 47, is dropped. Pasted text skips this check, so btnFind_Click still reads these fields
         ' through Val.
-        If Asc(e.KeyChar) = 8 Then
+        If e.KeyChar = ControlChars.Back Then
         ElseIf Asc(e.KeyChar) < 46 Or Asc(e.KeyChar) > 57 Or Asc(e.KeyChar) = 47 Then
             e.Handled = True
         End If
     End Sub
     Private Sub txtWidth_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtWidth.KeyPress
-        If Asc(e.KeyChar) = 8 Then
+        If e.KeyChar = ControlChars.Back Then
         ElseIf Asc(e.KeyChar) < 46 Or Asc(e.KeyChar) > 57 Or Asc(e.KeyChar) = 47 Then
             e.Handled = True
         End If
     End Sub
     Private Sub txtLength1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtLength1.KeyPress
-        If Asc(e.KeyChar) = 8 Then
+        If e.KeyChar = ControlChars.Back Then
         ElseIf Asc(e.KeyChar) < 46 Or Asc(e.KeyChar) > 57 Or Asc(e.KeyChar) = 47 Then
             e.Handled = True
         End If
     End Sub
     Private Sub txtLength2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtLength2.KeyPress
-        If Asc(e.KeyChar) = 8 Then
+        If e.KeyChar = ControlChars.Back Then
         ElseIf Asc(e.KeyChar) < 46 Or Asc(e.KeyChar) > 57 Or Asc(e.KeyChar) = 47 Then
             e.Handled = True
         End If

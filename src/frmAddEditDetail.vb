@@ -1045,11 +1045,11 @@ Public Class frmAddEditDetail
     End Sub
 
     ''' <summary>
-    ''' Digits, backspace (Chr(8)) and "." are allowed. All other keys are swallowed.
+    ''' Digits, backspace and "." are allowed. All other keys are swallowed.
     ''' </summary>
     Private Sub txtQty_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtQty.KeyPress
         If IsNumericOnly(e.KeyChar) = False Then
-            If e.KeyChar = Chr(8) Or e.KeyChar = "." Then
+            If e.KeyChar = ControlChars.Back Or e.KeyChar = "." Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -1059,7 +1059,7 @@ Public Class frmAddEditDetail
 
     Private Sub txtWeight_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtWeight.KeyPress
         If IsNumericOnly(e.KeyChar) = False Then
-            If e.KeyChar = Chr(8) Or e.KeyChar = "." Then
+            If e.KeyChar = ControlChars.Back Or e.KeyChar = "." Then
                 e.Handled = False
             Else
                 e.Handled = True

@@ -570,7 +570,7 @@ End Sub
 
 Private Sub TxtDelTol_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtDelTol.KeyPress
     ' Character code 8 is Backspace and is always allowed.
-    If Not (Asc(e.KeyChar) = 8) Then
+    If Not (e.KeyChar = ControlChars.Back) Then
         ' Only '.' (46) and the digits '0' to '9' (48 to 57) get through. Code 47, '/', sits
         ' between them and is blocked explicitly.
         If Asc(e.KeyChar) < 46 Or Asc(e.KeyChar) > 57 Or Asc(e.KeyChar) = 47 Then

@@ -99,7 +99,7 @@ Partial Public Class frmEntry
                     ' switched by btnFlag are not restored on this path.
                     sdaSO.Fill(DtSO)
                 Catch ex As Exception
-                    MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(ex.Message, mError, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     DtSO = Nothing
                     transaction.Rollback()
                     conn.Close()

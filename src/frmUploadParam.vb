@@ -744,7 +744,7 @@ Public Class frmUploadParam
                         Try
                             da.Fill(dtInx)
                         Catch ex As Exception
-                            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            MessageBox.Show(ex.Message, mError, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             dtInx = Nothing
                             transaction.Rollback()
                             sqlConn.Close()

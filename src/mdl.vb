@@ -44,7 +44,7 @@ Module mdl
     ''' tab (9) and the current culture's decimal separator. Both "." and the local separator are
     ''' let through.
     ''' </summary>
-    Public numDecimal As String = "0123456789." & Chr(8) & Chr(13) & Chr(9) & System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator()
+    Public numDecimal As String = "0123456789." & ControlChars.Back & ControlChars.Cr & ControlChars.Tab & System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator()
     Public cb, rbStatus, userSameLoc, cmbKeyPress, validateForm As Boolean
     Public mst As MasterInterfaceLib = New MasterInterfaceLib
     Public ifc As SOInterfaceLib = New SOInterfaceLib
