@@ -51,7 +51,7 @@ Partial Public Class frmEntry
                     OrderTypeCode = "N"
                 End If
 
-                ' This statement goes into the batch at 148 as its first entry, so the header is
+                ' This statement goes into the batch below as its first entry, so the header is
                 ' written before any of its lines.
                 strQry = ifc.SaveSO(SOTypeCode, _
                                     OrderTypeCode, _
@@ -85,7 +85,7 @@ Partial Public Class frmEntry
                 Dim conn As New SqlConnection(ConnectionString)
                 ' The header statement is run once here only to learn the new order number. The
                 ' transaction is then rolled back, and the same statement is replayed in the batch
-                ' at 148.
+                ' below.
                 Dim cmd As New SqlCommand(strQry, conn)
                 conn.Open()
                 transaction = conn.BeginTransaction
@@ -106,7 +106,7 @@ Partial Public Class frmEntry
                     Exit Sub
                 End Try
                 ' A missing row throws and ends in the outer Catch. A DBNull number becomes "",
-                ' which skips the lines and fails the check at 151.
+                ' which skips the lines and fails the check after the batch.
                 SONumber = DtSO.Rows(0)("SONumber").ToString().Trim
 
                 ' Nothing from the trial run is kept. The lines below are keyed by this number, so
@@ -131,7 +131,7 @@ Partial Public Class frmEntry
                                 Dim dtImage As DataTable = DAL.GetDataTable(CommandSQL)
                                 If dtImage.Rows.Count <= 0 Then
                                     ' The upload runs at once. It is not one of the statements
-                                    ' collected for the batch at 148, so it happens before that
+                                    ' collected for the batch, so it happens before that
                                     ' batch and apart from it.
                                     ifc.InsertImage(strFileInspection, "spUploadImage1")
                                 End If
@@ -415,7 +415,7 @@ Partial Public Class frmEntry
             If stateEntry = "new" Then
                 SONumber = ""
                 ' The Connection of a SqlTransaction is Nothing once it has been committed or
-                ' rolled back. This guard stops a second Rollback after the ones at 91 or 96,
+                ' rolled back. This guard stops a second Rollback after the trial run's ones,
                 ' which would throw.
                 If transaction IsNot Nothing AndAlso transaction.Connection IsNot Nothing Then
                     transaction.Rollback()
