@@ -274,8 +274,8 @@ Public Class SOInterfaceLib
         "InspDrawing", "SOStatus", "NextProcess", "NextDocNo"}
 
     Private Shared Function LineValues(ByVal ParamArray v() As Object) As String()
-        Dim dd As String = If(v(1), "").ToString.Trim
-        Dim deliveryDate As String = If(dd = "", "NULL", Lit(Date.ParseExact(dd, "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")))
+        Dim dateText As String = If(v(1), "").ToString.Trim
+        Dim deliveryDate As String = If(dateText = "", "NULL", Lit(Date.ParseExact(dateText, "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")))
         Return {Lit(v(0)), deliveryDate, Lit(v(2)), Lit(v(3)), Lit(v(4)), Lit(v(5)), Lit(v(6)), Lit(v(7)), Lit(v(8)), Lit(v(9)), Lit(v(10)), Lit(v(11)),
             Lit(v(12)), Lit(v(13)), Lit(v(14)), Num(v(15)), Num(v(16)), Num(v(17)), Num(v(18)), Num(v(19)), Num(v(20)), Num(v(21)), Num(v(22)),
             Lit(v(23)), Lit(v(24)), Num(v(25)), Num(v(26)), Lit(v(27)), Lit(v(28)), Lit(v(29)), Lit(v(30)), Lit(v(31)), Lit(v(32))}

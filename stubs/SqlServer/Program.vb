@@ -7,15 +7,15 @@ Module Program
         Dim port = 1433
         Dim env = Environment.GetEnvironmentVariable("SQLSTUB_PORT")
         If Not String.IsNullOrEmpty(env) Then port = CInt(env)
-        Dim l As New TcpListener(IPAddress.Loopback, port)
-        l.Start()
+        Dim listener As New TcpListener(IPAddress.Loopback, port)
+        listener.Start()
         Console.WriteLine($"SQL Server stand-in listening on 127.0.0.1:{port}; names file {NamesPath()}")
         Do
-            Dim c = l.AcceptTcpClient()
-            c.NoDelay = True
-            Dim s As New Session(c)
-            Dim t As New Thread(AddressOf s.Run) With {.IsBackground = True}
-            t.Start()
+            Dim client = listener.AcceptTcpClient()
+            client.NoDelay = True
+            Dim session As New Session(client)
+            Dim thread As New Thread(AddressOf session.Run) With {.IsBackground = True}
+            thread.Start()
         Loop
     End Sub
 End Module

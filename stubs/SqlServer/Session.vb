@@ -7,7 +7,7 @@ Public Class RpcParam
 End Class
 
 Public Class Session
-    Shared Counter As Integer = 50
+    Shared SpidCounter As Integer = 50
     Shared ReadOnly BuiltinsLock As New Object
     ReadOnly Client As TcpClient
     ReadOnly S As Stream
@@ -19,7 +19,7 @@ Public Class Session
     Dim TxId As Long
 
     Sub New(c As TcpClient)
-        Client = c : S = c.GetStream() : Spid = Interlocked.Increment(Counter)
+        Client = c : S = c.GetStream() : Spid = Interlocked.Increment(SpidCounter)
     End Sub
 
     Shared Function Clip(sql As String) As String
@@ -170,9 +170,9 @@ Public Class Session
     End Function
 
     Function RunOne(sql As String, first As String, tr As Translated, prms As List(Of RpcParam), w As TdsWriter, doneTok As Integer) As Boolean
-        Dim sp = Tx IsNot Nothing
+        Dim useSavepoint = Tx IsNot Nothing
         Try
-            If sp Then Tx.Save("tds_stmt")
+            If useSavepoint Then Tx.Save("tds_stmt")
             Using cmd As New NpgsqlCommand(sql, Pg, Tx)
                 cmd.CommandTimeout = 0
                 If prms IsNot Nothing Then
@@ -196,10 +196,10 @@ Public Class Session
                     End If
                 End Using
             End Using
-            If sp Then Tx.Release("tds_stmt")
+            If useSavepoint Then Tx.Release("tds_stmt")
             Return True
         Catch ex As Exception
-            If sp Then
+            If useSavepoint Then
                 Try : Tx.Rollback("tds_stmt") : Catch : End Try
             End If
             Dim msg = If(TypeOf ex Is PostgresException, DirectCast(ex, PostgresException).MessageText, ex.Message)
@@ -287,8 +287,7 @@ Public Class Session
         Try
             Select Case kind
                 Case 5   ' TM_BEGIN_XACT
-                    Dim iso = r.U8()
-                    BeginTx(iso, w)
+                    BeginTx(r.U8(), w)
                 Case 7, 8   ' TM_COMMIT_XACT, TM_ROLLBACK_XACT
                     Dim name = TmName(r)
                     Dim flags = r.U8()

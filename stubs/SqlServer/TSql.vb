@@ -200,7 +200,7 @@ Public Module TSql
             Dim a = NextSig(t, i)
             t(i).Blank()
             If a >= 0 AndAlso t(a).T = "(" Then
-                Dim b = NextSig(t, a), c = NextSig(t, NextSig(t, a))
+                Dim b = NextSig(t, a), c = NextSig(t, b)
                 topN = t(b).T : t(a).Blank() : t(b).Blank() : t(c).Blank() : i = NextSig(t, c)
             ElseIf a >= 0 Then
                 topN = t(a).T : t(a).Blank() : i = NextSig(t, a)

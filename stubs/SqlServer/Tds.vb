@@ -41,7 +41,7 @@ Public Module TdsIo
         Return m
     End Function
 
-    ' Sends a reply (packet type 4) split into packets of at most packetSize bytes.
+    ' Sends a message of the given packet type, split into packets of at most packetSize bytes.
     Public Sub SendMessage(s As Stream, type As Integer, data As Byte(), packetSize As Integer, spid As Integer)
         Dim room = packetSize - 8
         Dim pos = 0
@@ -66,34 +66,34 @@ End Module
 
 ' Little-endian reader over a message body.
 Public Class TdsReader
-    Public D As Byte()
+    Public Data As Byte()
     Public Pos As Integer
-    Sub New(data As Byte(), Optional start As Integer = 0)
-        D = data : Pos = start
+    Sub New(data As Byte())
+        Me.Data = data
     End Sub
     Function U8() As Integer
-        Pos += 1 : Return D(Pos - 1)
+        Pos += 1 : Return Data(Pos - 1)
     End Function
     Function U16() As Integer
-        Pos += 2 : Return D(Pos - 2) Or (CInt(D(Pos - 1)) << 8)
+        Pos += 2 : Return Data(Pos - 2) Or (CInt(Data(Pos - 1)) << 8)
     End Function
     Function I32() As Integer
-        Pos += 4 : Return BitConverter.ToInt32(D, Pos - 4)
+        Pos += 4 : Return BitConverter.ToInt32(Data, Pos - 4)
     End Function
     Function U32() As Long
-        Pos += 4 : Return BitConverter.ToUInt32(D, Pos - 4)
+        Pos += 4 : Return BitConverter.ToUInt32(Data, Pos - 4)
     End Function
     Function I64() As Long
-        Pos += 8 : Return BitConverter.ToInt64(D, Pos - 8)
+        Pos += 8 : Return BitConverter.ToInt64(Data, Pos - 8)
     End Function
     Function Bytes(n As Integer) As Byte()
         Dim b(n - 1) As Byte
-        Buffer.BlockCopy(D, Pos, b, 0, n)
+        Buffer.BlockCopy(Data, Pos, b, 0, n)
         Pos += n
         Return b
     End Function
     Function UStr(chars As Integer) As String
-        Pos += chars * 2 : Return Encoding.Unicode.GetString(D, Pos - chars * 2, chars * 2)
+        Pos += chars * 2 : Return Encoding.Unicode.GetString(Data, Pos - chars * 2, chars * 2)
     End Function
     Function BVarChar() As String
         Return UStr(U8())
@@ -111,7 +111,7 @@ Public Class TdsReader
         Do
             Dim n = I32()
             If n = 0 Then Exit Do
-            ms.Write(D, Pos, n) : Pos += n
+            ms.Write(Data, Pos, n) : Pos += n
         Loop
         Return ms.ToArray()
     End Function
@@ -130,9 +130,6 @@ Public Class TdsWriter
     End Sub
     Sub I32(v As Integer)
         Bytes(BitConverter.GetBytes(v))
-    End Sub
-    Sub U32(v As Long)
-        Bytes(BitConverter.GetBytes(CUInt(v And &HFFFFFFFFL)))
     End Sub
     Sub I64(v As Long)
         Bytes(BitConverter.GetBytes(v))

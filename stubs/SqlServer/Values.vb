@@ -2,7 +2,7 @@
 ' Values: PostgreSQL result sets -> COLMETADATA/ROW tokens, and typed TDS RPC parameter values -> .NET values.
 
 Public Module Results
-    ReadOnly Day1 As New DateTime(1, 1, 1)
+    ReadOnly Day1 As DateTime = DateTime.MinValue
 
     ' Writes COLMETADATA and one ROW per row; returns the row count.
     Function Write(rd As NpgsqlDataReader, w As TdsWriter, tr As Translated) As Integer
@@ -39,7 +39,7 @@ Public Module Results
             If kinds(i) = "dec" Then
                 If schema(i).NumericScale.HasValue AndAlso schema(i).NumericScale.Value > 0 Then scales(i) = schema(i).NumericScale.Value
                 For Each row In rows
-                    If TypeOf row(i) Is Decimal Then scales(i) = Math.Max(scales(i), (Decimal.GetBits(CDec(row(i)))(3) >> 16) And &HFF)
+                    If TypeOf row(i) Is Decimal Then scales(i) = Math.Max(scales(i), CDec(row(i)).Scale)
                 Next
             End If
             For Each row In rows
@@ -105,7 +105,7 @@ Public Module Results
                 Dim raw(12) As Byte
                 For k = 0 To 2 : Buffer.BlockCopy(BitConverter.GetBytes(bits(k)), 0, raw, k * 4, 4) : Next
                 Dim mag As New BigInteger(raw)
-                Dim sc = (bits(3) >> 16) And &HFF
+                Dim sc As Integer = d.Scale
                 If scale > sc Then mag *= BigInteger.Pow(10, scale - sc)
                 If scale < sc Then mag /= BigInteger.Pow(10, sc - scale)
                 Dim b = mag.ToByteArray()
@@ -141,10 +141,10 @@ Public Module Results
 End Module
 
 Public Module ParamValue
-    ReadOnly Day1 As New DateTime(1, 1, 1)
+    ReadOnly Day1 As DateTime = DateTime.MinValue
     ReadOnly Day1900 As New DateTime(1900, 1, 1)
 
-    Function LE(b As Byte()) As Long
+    Function LittleEndian(b As Byte()) As Long
         Dim v As Long = 0
         For k = b.Length - 1 To 0 Step -1 : v = (v << 8) Or b(k) : Next
         Return v
@@ -183,14 +183,14 @@ Public Module ParamValue
             Case &H28
                 Dim n = r.U8()
                 If n = 0 Then Return DBNull.Value
-                Return Day1.AddDays(LE(r.Bytes(3)))
+                Return Day1.AddDays(LittleEndian(r.Bytes(3)))
             Case &H29, &H2A, &H2B
                 Dim sc = r.U8(), n = r.U8()
                 If n = 0 Then Return DBNull.Value
                 Dim tlen = n - If(t = &H29, 0, 3) - If(t = &H2B, 2, 0)
-                Dim ticks = LE(r.Bytes(tlen)) * CLng(Math.Pow(10, 7 - sc))
+                Dim ticks = LittleEndian(r.Bytes(tlen)) * CLng(Math.Pow(10, 7 - sc))
                 If t = &H29 Then Return New TimeSpan(ticks)
-                Dim dt = Day1.AddDays(LE(r.Bytes(3))).AddTicks(ticks)
+                Dim dt = Day1.AddDays(LittleEndian(r.Bytes(3))).AddTicks(ticks)
                 If t = &H2A Then Return dt
                 Dim off = BitConverter.ToInt16(r.Bytes(2), 0)
                 Return New DateTimeOffset(dt, TimeSpan.Zero).ToOffset(TimeSpan.FromMinutes(off))
@@ -229,7 +229,7 @@ Public Module ParamValue
         Select Case t
             Case &H26
                 Select Case n
-                    Case 1 : Return CInt(r.U8())
+                    Case 1 : Return r.U8()
                     Case 2 : Return CInt(BitConverter.ToInt16(r.Bytes(2), 0))
                     Case 4 : Return r.I32()
                     Case Else : Return r.I64()
