@@ -1,4 +1,4 @@
--- Master data for entering and uploading sales orders, one user, and the program's messages.
+-- Master data for entering and uploading sales orders, two users, and the program's messages.
 SET search_path TO dbo, public;
 
 INSERT INTO SYS_User (UserID, FullName, LocationCode) VALUES

@@ -2,7 +2,7 @@
 Public Module TestDb
     Public ReadOnly ConnectionString As String = "Server=" & Ui.Server & ";initial Catalog=" & Ui.Database & ";User ID=sa;Password=sa"
 
-    ''' <summary>Empties what the jobs write, so each test starts from the seed.</summary>
+    ''' <summary>Empties what the program and the tests write, so each test starts from the seed.</summary>
     Public Sub Reset()
         Exec("DELETE FROM SLS_Order_Detail; DELETE FROM SLS_Order; DELETE FROM SLS_Scrap_Detail; DELETE FROM SLS_Scrap; " &
              "DELETE FROM SLS_Schedule_Detail; DELETE FROM SLS_Schedule_Product; DELETE FROM INV_Product_Stock; DELETE FROM DLV_LR_Detail; " &
