@@ -512,9 +512,9 @@ Partial Public Class frmEntry
                 Dim strTS As String = System.Text.Encoding.GetEncoding("iso-8859-1").GetString(DtTSO.Rows(0)("Timestamp"))
 
                 If strTS.Equals(strTimeStamp) Then
-                    Dim x As String
-                    x = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.YesNo + MsgBoxStyle.Question, SysMsg.fGetmessageType("YESNODEL"))
-                    If x = vbYes Then
+                    Dim answer As MsgBoxResult
+                    answer = MsgBox(SysMsg.fGetSysMessage("", "", "YESNODEL"), MsgBoxStyle.YesNo + MsgBoxStyle.Question, SysMsg.fGetmessageType("YESNODEL"))
+                    If answer = vbYes Then
                         ' Removing "_32" makes an assembly named e.g. "App_32" record the same
                         ' ModPrgID as "App".
                         Dim SQLDeleteMaster As String = "UPDATE SLS_ORDER SET Status = 'N', ModUserID='" & strUserLogin.Replace("'", "''") & "', ModPCID='" & SystemInformation.ComputerName.Replace("'", "''") & "', ModPrgID='" & My.Application.Info.AssemblyName.Replace("_32", "") & "' WHERE SONo = '" & SONumber.Replace("'", "''") & "'"
